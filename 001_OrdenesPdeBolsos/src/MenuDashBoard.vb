@@ -371,7 +371,7 @@ Public Class MenuDashBoard
             If lbHayArchivosIguales Then
                 If AbrirConsulta(DR, "generalseldazo.crpzp ORDER BY Archivo") Then
                     Dim Arch2 As New pelmeDex.Archivos
-                    Do While DR.Read
+                    Do
                         Dim NomArch As String = CStr(DR.Item(0))
                         ' Names that would land outside DeCrystalReports are skipped. Column 0
                         ' holds the name and column 2 the file bytes.
@@ -382,7 +382,7 @@ Public Class MenuDashBoard
                             lbHayArchivosIguales = False
                             Exit Do
                         End If
-                    Loop
+                    Loop While DR.Read
                     If lbHayArchivosIguales Then
                         For lbAjusta = 1 To colArchivos.Count
                             Arch = colArchivos.Item(CInt(lbAjusta))

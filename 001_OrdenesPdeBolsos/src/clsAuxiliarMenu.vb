@@ -103,7 +103,7 @@ Public Class clsAuxiliarMenu
         Do
             blAcceso = DeConex.PedirUsuario(deBdD, AuxUser, pbUsers, Nothing, Nothing)
             If blAcceso Then
-                If pbUsers.IdUsuario > 1 And Accede(17, False) Then 'Que no esté autorizado
+                If pbUsers.IdUsuario > 1 And Accede(2, False) Then 'Que no esté autorizado
                     blAcceso = False
                     jlMsgBox("¡El usuario indicado está inactivo!" & _
                              vbNewLine & vbNewLine & _

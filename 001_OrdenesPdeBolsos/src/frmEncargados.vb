@@ -52,7 +52,7 @@ Public Class frmEncargados
         ' A salesperson from the first point of sale is offered only if the same Clave exists in
         ' every other one.
         If AbrirConsulta(rVtas, clnPdeVs(1) + ".vendedores ORDER BY Clave", "Clave, Nombre", False) Then
-            While rVtas.Read
+            Do
                 res = True
                 For iPV = 2 To clnPdeVs.Count
                     If Not AbrirConsulta(rVend, clnPdeVs(iPV) + ".vendedores WHERE Clave = '" + Replace(rVtas(0).ToString(), "'", "''") + "' LIMIT 1", "*", False) Then
@@ -65,7 +65,7 @@ Public Class frmEncargados
                     ' spaces. "V01" & ChrW(160) & "- Ana" gives "V01" in cmdGrabar.
                     cmbEncargados.Items.Add(rVtas(0) + ChrW(160) + "- " + rVtas(1))
                 End If
-            End While
+            Loop While rVtas.Read
         End If
 
         rVtas = Nothing

@@ -32,12 +32,12 @@ Public Class frmTraspaso
 
     ' Only warehouses assigned to the current user are listed.
     If AbrirConsulta(dtR, "traspasar WHERE IdUsuario = " & pbUsers.IdUsuario.ToString & " ORDER BY Bodega", "Bodega, NombreComercial") Then
-      Do While dtR.Read
+      Do
         clsB = New clsBodegas
         clsB.BaseDD = dtR(0)
         clsB.Nombre = dtR(1)
         cmbBodegas.Items.Add(clsB.BaseDD & " - " & clsB.Nombre)
-      Loop
+      Loop While dtR.Read
     End If
 
     dtgProds.RowsDefaultCellStyle.BackColor = cApp.Efec.ColorFuerte
