@@ -191,6 +191,7 @@ Public Class abcUsuarios
             End If
 
             btnBodegas.Visible = True
+            btnAccesoE.Visible = True
 
             chkNormal.Checked = (deRow.Item("FormatoNormal") = 1)
 

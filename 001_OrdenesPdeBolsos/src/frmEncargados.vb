@@ -51,7 +51,7 @@ Public Class frmEncargados
 
         ' A salesperson from the first point of sale is offered only if the same Clave exists in
         ' every other one.
-        If AbrirConsulta(rVtas, clnPdeVs(1) + ".vendedores ORDER BY Clave", "Clave, Nombre", False) Then
+        If clnPdeVs.Count > 0 AndAlso AbrirConsulta(rVtas, clnPdeVs(1) + ".vendedores ORDER BY Clave", "Clave, Nombre", False) Then
             Do
                 res = True
                 For iPV = 2 To clnPdeVs.Count

@@ -86,7 +86,7 @@ Public Class frmRestauracion
                 ' The file name is read as "AAAAMMDD?HHMM_base.rsp": the database name follows the
                 ' last underscore, and the date and time come before it.
                 shPosicionIni = InStrRev(stArchivo, "_")
-                shPosicionFin = InStrRev(stArchivo, "\")
+                shPosicionFin = InStrRev(stArchivo, IO.Path.DirectorySeparatorChar)
 
                 ' This is the file name without its folder. It is cut at its own last underscore
                 ' further down.
