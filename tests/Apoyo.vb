@@ -163,6 +163,16 @@ Friend Module Apoyo
         End SyncLock
     End Function
 
+    ''' <summary>
+    ''' Presses a button as a person would: once the window has caught up, and only if it can be
+    ''' reached (shown and enabled).
+    ''' </summary>
+    Friend Sub Pulsar(ByVal btnBoton As Button)
+        Application.DoEvents()
+        Assert.True(btnBoton.CanSelect, btnBoton.Name & " no se puede pulsar")
+        btnBoton.PerformClick()
+    End Sub
+
     Friend Function Boton(ByVal ctlDentro As Control, ByVal stTexto As String) As Button
         Return CType(Buscar(ctlDentro, Function(c) TypeOf c Is Button AndAlso c.Text = stTexto), Button)
     End Function
@@ -175,6 +185,13 @@ Friend Module Apoyo
         Next
         Return Nothing
     End Function
+
+    ''' <summary>
+    ''' Calls a private event handler of a form, as the key or event would.
+    ''' </summary>
+    Friend Sub Invocar(ByVal objDueño As Object, ByVal stMetodo As String, ParamArray Argumentos() As Object)
+        objDueño.GetType().GetMethod(stMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(objDueño, Argumentos)
+    End Sub
 
     Friend Function TextoDe(ByVal ctlDentro As Control) As String
         Dim stTexto As String = ctlDentro.Text
@@ -258,6 +275,26 @@ Friend Module Apoyo
             dt.Load(cmd.ExecuteReader())
             Return dt
         End Using
+    End Function
+
+    ''' <summary>
+    ''' A user stored as the users catalogue stores one, with the program's codecs.
+    ''' </summary>
+    Friend Function CrearUsuario(ByVal stUsuario As String, ByVal stPassword As String, ByVal stModulos As String) As Integer
+        Dim deAU As New pelmeDex.AuxiliarUsuarios
+        OrdenesPdeBolsos.Modulo.AsignaCodecs(deAU)
+        Ejecutar("DELETE FROM bddtraspasos.usuarios WHERE " & deAU.BusquedaUsuario(stUsuario))
+        Ejecutar("INSERT INTO bddtraspasos.usuarios (Usuario, Nombre, Codigo, Modulos, MasDatos) VALUES (" & deAU.EscribeUsuario(stUsuario) & ", " &
+                 deAU.EscribeNombre("USUARIO " & stUsuario) & ", " & deAU.EscribePassword(stPassword) & ", " & deAU.EscribeModulos(stModulos) & ", " & deAU.EscribeMasDatos("") & ")")
+        Return CInt(Valor("SELECT Id FROM bddtraspasos.usuarios WHERE " & deAU.BusquedaUsuario(stUsuario)))
+    End Function
+
+    Friend Function LeerUsuario(ByVal stUsuario As String) As DataRow
+        Dim deAU As New pelmeDex.AuxiliarUsuarios
+        OrdenesPdeBolsos.Modulo.AsignaCodecs(deAU)
+        Dim dt As DataTable = Tabla("SELECT Id, " & deAU.LeeNombre & ", " & deAU.LeePassword & ", " & deAU.LeeModulos & ", " & deAU.LeeMasDatos &
+                                    ", ColorFondo, FormatoNormal FROM bddtraspasos.usuarios WHERE " & deAU.BusquedaUsuario(stUsuario))
+        Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0))
     End Function
 
     Friend Function Valor(ByVal stSQL As String, ParamArray Valores() As Object) As Object

@@ -306,9 +306,9 @@ Public Class abcUsuarios
 
     Private Sub cmdListar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdListar.Click
         If Accede(8, True) = False Then Exit Sub
+        TabPage3.Parent = Me.TabControl1
         TabPage1.Parent = Nothing
         TabPage2.Parent = Nothing
-        TabPage3.Parent = Me.TabControl1
         AbrirDataGrid(Me.DataGridView1, "usuarios ORDER BY " & deAU.CampoNombre(), _
                       deAU.LeeUsuario & CambXXX(",XXX,Id", deAU.LeeNombre), Me.Name, True, False, 50)
         Me.DataGridView1.Columns.Item(2).Visible = False
@@ -323,15 +323,15 @@ Public Class abcUsuarios
     End Sub
 
     Private Sub btnRegresar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegresar.Click
-        TabPage3.Parent = Nothing
         TabPage1.Parent = Me.TabControl1
+        TabPage3.Parent = Nothing
         txtUsuario.Focus()
     End Sub
 
     Private Sub btnRegresar2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegresar2.Click
         trvModulos.Visible = False
-        TabPage2.Parent = Nothing
         TabPage1.Parent = Me.TabControl1
+        TabPage2.Parent = Nothing
         ' Regresar y no alterar nada
     End Sub
 
@@ -474,8 +474,8 @@ Public Class abcUsuarios
     End Sub
 
     Private Sub btnRegresar3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegresar3.Click
-        TabPage4.Parent = Nothing
         TabPage1.Parent = Me.TabControl1
+        TabPage4.Parent = Nothing
     End Sub
 
     Private Sub btnGenerar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerar.Click
@@ -485,6 +485,7 @@ Public Class abcUsuarios
         Dim stUnidad As String = cmbUnidades.Text
         If SiOno("Confirme si desea generar el archivo para acceso electrónico en la unidad " + stUnidad, "Archivo de acceso al programa", True) Then
             Dim deAcceso As New AuxiliarUsuarios
+            AsignaCodecs(deAcceso)
             Dim fecha As Date
             meses = cmbMeses.SelectedIndex + 1
             fecha = DateAdd(DateInterval.Month, meses, Now)
