@@ -244,11 +244,8 @@ Friend Module Apoyo
     ''' Loads the stand-in point-of-sale databases again.
     ''' </summary>
     Friend Sub RecargarPuntoDeVenta()
-        Dim prMysql As New Process
-        prMysql.StartInfo = New ProcessStartInfo("mysql", "-ubolsos -pbolsos") With {.UseShellExecute = False, .RedirectStandardInput = True}
-        prMysql.Start()
-        prMysql.StandardInput.Write(File.ReadAllText(Path.Combine(Raiz, "stubs", "puntodeventa.sql")))
-        prMysql.StandardInput.Close()
+        Dim prMysql As Process = Process.Start(New ProcessStartInfo("mysql", "-ubolsos -pbolsos --default-character-set=utf8mb4 -e ""source " &
+                                                                    Path.Combine(Raiz, "stubs", "puntodeventa.sql") & """") With {.UseShellExecute = False})
         prMysql.WaitForExit()
         Assert.Equal(0, prMysql.ExitCode)
     End Sub
