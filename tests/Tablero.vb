@@ -49,8 +49,9 @@ Public Class Tablero
 
     <Fact>
     Public Sub SubeLosArchivosNuevosYRegistraLaSesion()
+        Programa.Sesion()
         Programa.Cerrar()
-        Preparar()
+        Ejecutar("DELETE FROM bddtraspasos.archivosvarios WHERE NombreArchivo = ?", "nota de O'Brien.txt")
         Dim stArchivo As String = Path.Combine(RutaPrograma, "SubirArchivos", "nota de O'Brien.txt")
         File.WriteAllText(stArchivo, "primera")
         Assert.True(Arrancar(), AvisosVistos())
