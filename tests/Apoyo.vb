@@ -193,6 +193,14 @@ Friend Module Apoyo
         objDueño.GetType().GetMethod(stMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(objDueño, Argumentos)
     End Sub
 
+    ''' <summary>
+    ''' What a window manager does for a window it brings to the front: Xvfb runs none, so Mono
+    ''' raises no Activated event by itself.
+    ''' </summary>
+    Friend Sub Activar(ByVal frmVentana As Form)
+        Invocar(frmVentana, "OnActivated", EventArgs.Empty)
+    End Sub
+
     Friend Function TextoDe(ByVal ctlDentro As Control) As String
         Dim stTexto As String = ctlDentro.Text
         For Each ctlHijo As Control In ctlDentro.Controls
@@ -206,6 +214,11 @@ Friend Module Apoyo
     ''' closed after a few seconds and noted as unexpected, so that no test waits forever.
     ''' </summary>
     Private Sub RevisarDialogos(ByVal sender As Object, ByVal e As EventArgs)
+        ' A window shown again (a default instance) is a new showing.
+        atendidas.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
+        For Each frmVista As Form In vistasDesde.Keys.Where(Function(f) f.IsDisposed OrElse Not f.Visible).ToList
+            vistasDesde.Remove(frmVista)
+        Next
         For Each frmAbierta As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
             If frmAbierta.IsDisposed OrElse Not frmAbierta.Visible OrElse Not frmAbierta.Modal OrElse atendidas.Contains(frmAbierta) Then Continue For
             If frmAbierta.Name = "MenuDashBoard" Then Continue For

@@ -67,7 +67,8 @@ Public Class RespaldoRestauracion
             .mvNombreArch = ArchivoRespaldo
             .mvExeDump = Ejecutable
             .mvBdDaRestaurar = BaseDeDatos
-            .mvRutaApp = RutaRespaldo
+            ' The folder without its final "\", which Mono's processes cannot start in.
+            .mvRutaApp = If(RutaRespaldo.EndsWith("\") AndAlso Not RutaRespaldo.EndsWith(":\"), RutaRespaldo.Substring(0, RutaRespaldo.Length - 1), RutaRespaldo)
             HoraInicial = Hora()
             .ShowDialog()
             HoraFinal = Hora()
