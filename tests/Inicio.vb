@@ -20,7 +20,7 @@ Public Class Inicio
         Assert.Equal(1, pbUsers.IdUsuario)
         Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM bddtraspasos.usuariosconectados WHERE Usuario = 'ADMIN' AND Conectado = 1")))
         EnUI(Sub()
-                 Assert.Equal(OrdenesPdeBolsos.My.MyProject.Application.Info.ProductName, Formas.MenuDashBoard.lblTitulo.Text)
+                 Assert.Equal("Órdenes de bolsos", Formas.MenuDashBoard.lblTitulo.Text)
                  Assert.Equal(Color.Silver, cApp.Efec.ColorFuerte)
              End Sub)
         Assert.DoesNotContain("INESPERADO", AvisosVistos())

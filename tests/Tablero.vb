@@ -57,7 +57,9 @@ Public Class Tablero
         Assert.True(Arrancar(), AvisosVistos())
         Assert.False(File.Exists(stArchivo))
         Assert.Equal("primera", Text.Encoding.UTF8.GetString(CType(Valor("SELECT Archivo FROM bddtraspasos.archivosvarios WHERE NombreArchivo = ?", "nota de O'Brien.txt"), Byte())))
-        Dim inSesion As Integer = Menu.prIdIngreso
+        Dim inSesion As Integer
+        EnUI(Sub() inSesion = Menu.prIdIngreso)
+        Assert.Equal(1, CInt(Valor("SELECT Conectado FROM bddtraspasos.usuariosconectados WHERE Id = ?", inSesion)))
         Programa.Cerrar()
         Assert.Equal(0, CInt(Valor("SELECT Conectado FROM bddtraspasos.usuariosconectados WHERE Id = ?", inSesion)))
 
