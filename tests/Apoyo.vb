@@ -213,9 +213,23 @@ Friend Module Apoyo
     ''' Each modal window that shows gets the first answer waiting for it; one that none fits is
     ''' closed after a few seconds and noted as unexpected, so that no test waits forever.
     ''' </summary>
+    ''' <summary>
+    ''' Notes a window as answered until it hides: a default instance shown again is a new showing.
+    ''' </summary>
+    Private Sub Atender(ByVal frmDialogo As Form)
+        atendidas.Add(frmDialogo)
+        vistasDesde.Remove(frmDialogo)
+        Dim Ocultada As EventHandler = Nothing
+        Ocultada = Sub()
+                       If frmDialogo.Visible Then Exit Sub
+                       atendidas.Remove(frmDialogo)
+                       RemoveHandler frmDialogo.VisibleChanged, Ocultada
+                   End Sub
+        AddHandler frmDialogo.VisibleChanged, Ocultada
+    End Sub
+
     Private Sub RevisarDialogos(ByVal sender As Object, ByVal e As EventArgs)
-        ' A window shown again (a default instance) is a new showing.
-        atendidas.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
+        atendidas.RemoveWhere(Function(f) f.IsDisposed)
         For Each frmVista As Form In vistasDesde.Keys.Where(Function(f) f.IsDisposed OrElse Not f.Visible).ToList
             vistasDesde.Remove(frmVista)
         Next
@@ -229,7 +243,7 @@ Friend Module Apoyo
             End SyncLock
             Dim frmDialogo As Form = frmAbierta
             If deRespuesta IsNot Nothing Then
-                atendidas.Add(frmDialogo)
+                Atender(frmDialogo)
                 SyncLockAdd(Avisos, TextoDe(frmDialogo))
                 frmDialogo.BeginInvoke(New MethodInvoker(Sub()
                                                              Try
@@ -242,7 +256,7 @@ Friend Module Apoyo
             ElseIf Not vistasDesde.ContainsKey(frmDialogo) Then
                 vistasDesde(frmDialogo) = Now
             ElseIf Now - vistasDesde(frmDialogo) > TimeSpan.FromSeconds(4) Then
-                atendidas.Add(frmDialogo)
+                Atender(frmDialogo)
                 SyncLockAdd(Avisos, "INESPERADO: " & TextoDe(frmDialogo))
                 frmDialogo.Close()
             End If
