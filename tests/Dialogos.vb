@@ -6,6 +6,16 @@ Imports OrdenesPdeBolsos
 ''' pelmeDex's RTF editor.
 ''' </summary>
 Public Class Dialogos
+    Implements IDisposable
+
+    ''' <summary>
+    ''' These dialogs end by hiding themselves, and under Mono a modal window that hides leaves the
+    ''' others disabled (it closes properly): the dashboard is given back to the next test.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If EnMarcha Then EnUI(Sub() Formas.MenuDashBoard.Enabled = True)
+    End Sub
+
     Private Sub Autorizar(ByVal stUsuario As String, ByVal stPassword As String)
         Responder(Function(f) f.Name = "frmAutoriz",
                   Sub(f)

@@ -104,6 +104,6 @@ Friend Module Programa
     ''' Presses a button of the dashboard's side menu.
     ''' </summary>
     Friend Sub PulsarMenu(ByVal stNombre As String)
-        EnUI(Sub() CType(Buscar(Formas.MenuDashBoard, Function(c) c.Name = stNombre), Button).PerformClick())
+        EnUI(Sub() Pulsar(CType(Buscar(Formas.MenuDashBoard, Function(c) c.Name = stNombre), Button)))
     End Sub
 End Module
