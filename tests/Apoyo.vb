@@ -93,7 +93,9 @@ Friend Module Apoyo
                                                     listo.Set()
                                                 End Try
                                             End Sub))
-        If Not listo.Wait(TimeSpan.FromSeconds(inSegundos)) Then Throw New TimeoutException("La interfaz no terminó; avisos: " & String.Join(" / ", Avisos.ToArray))
+        If Not listo.Wait(TimeSpan.FromSeconds(inSegundos)) Then
+            Throw New TimeoutException("La interfaz no terminó; avisos: " & AvisosVistos() & "; errores: " & String.Join(" / ", ErroresUI.Select(Function(ex) ex.ToString).ToArray))
+        End If
         If errorUI IsNot Nothing Then Throw New Exception(errorUI.Message, errorUI)
         SyncLock ErroresUI
             If ErroresUI.Count > 0 Then
@@ -218,11 +220,12 @@ Friend Module Apoyo
     ''' </summary>
     Private Sub Atender(ByVal frmDialogo As Form)
         atendidas.Add(frmDialogo)
-        vistasDesde.Remove(frmDialogo)
+        vistasDesde(frmDialogo) = Now
         Dim Ocultada As EventHandler = Nothing
         Ocultada = Sub()
                        If frmDialogo.Visible Then Exit Sub
                        atendidas.Remove(frmDialogo)
+                       vistasDesde.Remove(frmDialogo)
                        RemoveHandler frmDialogo.VisibleChanged, Ocultada
                    End Sub
         AddHandler frmDialogo.VisibleChanged, Ocultada
@@ -234,8 +237,24 @@ Friend Module Apoyo
             vistasDesde.Remove(frmVista)
         Next
         For Each frmAbierta As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-            If frmAbierta.IsDisposed OrElse Not frmAbierta.Visible OrElse Not frmAbierta.Modal OrElse atendidas.Contains(frmAbierta) Then Continue For
+            If frmAbierta.IsDisposed OrElse Not frmAbierta.Visible OrElse Not frmAbierta.Modal Then Continue For
+            If atendidas.Contains(frmAbierta) Then
+                ' One answered that stays open long after is closed, so that no test waits forever.
+                If vistasDesde.ContainsKey(frmAbierta) AndAlso Now - vistasDesde(frmAbierta) > TimeSpan.FromSeconds(30) Then
+                    vistasDesde.Remove(frmAbierta)
+                    SyncLockAdd(Avisos, "INESPERADO, sin cerrar: " & TextoDe(frmAbierta))
+                    frmAbierta.Close()
+                End If
+                Continue For
+            End If
             If frmAbierta.Name = "MenuDashBoard" Then Continue For
+            ' A window is answered once its modal loop runs: its Load may still be pumping messages
+            ' (DoEvents) while it already shows.
+            If Not vistasDesde.ContainsKey(frmAbierta) Then
+                vistasDesde(frmAbierta) = Now
+                Continue For
+            End If
+            If Now - vistasDesde(frmAbierta) < TimeSpan.FromMilliseconds(300) Then Continue For
             Dim deRespuesta As Respuesta = Nothing
             SyncLock respuestas
                 deRespuesta = respuestas.FirstOrDefault(Function(r) r.Condicion(frmAbierta))
@@ -253,8 +272,6 @@ Friend Module Apoyo
                                                                  frmDialogo.Close()
                                                              End Try
                                                          End Sub))
-            ElseIf Not vistasDesde.ContainsKey(frmDialogo) Then
-                vistasDesde(frmDialogo) = Now
             ElseIf Now - vistasDesde(frmDialogo) > TimeSpan.FromSeconds(4) Then
                 Atender(frmDialogo)
                 SyncLockAdd(Avisos, "INESPERADO: " & TextoDe(frmDialogo))

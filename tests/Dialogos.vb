@@ -84,6 +84,7 @@ Public Class Dialogos
                       Pulsar(frmPed.btnAceptar2)
                       Assert.Equal(1, frmPed.dtgPedidos.RowCount)
                       Assert.Equal(290D, CDec(frmPed.dtgPedidos.Item(5, 0).Value))
+                      Application.DoEvents()
                       frmPed.dtgPedidos.CurrentCell = frmPed.dtgPedidos.Item(1, 0)
                       Pulsar(frmPed.btnAceptar)
                   End Sub)
