@@ -38,10 +38,12 @@ Public Class Controles
     End Sub
 
     ''' <summary>
-    ''' The control with the focus, looked for down from the active window.
+    ''' The control with the focus, looked for down from the active window (or, with no window
+    ''' manager to say which is active, the last window shown).
     ''' </summary>
     Friend Shared Function ControlActivo() As Control
         Dim ctlActivo As Control = Form.ActiveForm
+        If ctlActivo Is Nothing Then ctlActivo = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
         Do While TypeOf ctlActivo Is ContainerControl AndAlso CType(ctlActivo, ContainerControl).ActiveControl IsNot Nothing
             ctlActivo = CType(ctlActivo, ContainerControl).ActiveControl
         Loop
