@@ -130,6 +130,9 @@ Public Class Dialogos
                                                                     Assert.Equal("Hola mundo", frmEd.artEditor.Text.TrimEnd)
                                                                     frmEd.artEditor.Select(0, 4)
                                                                     Pulsar(frmEd.btnNegrita)
+                                                                    ' The character map and Paint start (here, their stand-ins).
+                                                                    Pulsar(frmEd.btnMapa)
+                                                                    Pulsar(frmEd.btnDibujo)
                                                                     Pulsar(If(blAceptar, frmEd.btnAceptar, frmEd.btnCancelar))
                                                                 End Sub)
                                                       Dim blAceptado As Boolean

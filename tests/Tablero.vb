@@ -36,6 +36,11 @@ Public Class Tablero
         EnUI(Sub() Menu.btnMenu.PerformClick())
         EnUI(Sub() Assert.Equal(inAncho, Menu.pnlPrincipal.Width))
 
+        ' The on-screen keyboard starts (here, its stand-in).
+        OlvidarRespuestas()
+        EnUI(Sub() Pulsar(Menu.btnTeclado))
+        Assert.DoesNotContain("teclado", AvisosVistos())
+
         ' The window list names the open forms and brings the one clicked forward.
         EnUI(Sub() Menu.btnVentanas.PerformClick())
         EnUI(Sub()
