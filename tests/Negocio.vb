@@ -136,6 +136,16 @@ Public Class Negocio
         Next
         Assert.Contains("no cuenta con existencia", AvisosVistos())
         Assert.Contains("El producto indicado no existe", AvisosVistos())
+        ' The quantity is typed over (a digit opens the cell's editor; under Xvfb the digit resent
+        ' by SendKeys reaches no window, so it is typed in the editor here).
+        EnUI(Sub()
+                 Dim dgvProductos As DataGridView = frmTrp().dtgProds
+                 dgvProductos.CurrentCell = dgvProductos.Item(2, 1)
+                 Invocar(frmTrp(), "dtgProds_KeyPress", dgvProductos, New KeyPressEventArgs("3"c))
+                 Assert.True(dgvProductos.IsCurrentCellInEditMode)
+                 dgvProductos.EditingControl.Text = "3"
+                 dgvProductos.EndEdit()
+             End Sub)
         ' From datos03: P003 by its alternate code, and P001, which is then taken out again.
         EnUI(Sub() frmTrp().cmbBodegas.SelectedIndex = 1)
         Capturar("MOCH-AZ")
@@ -146,7 +156,7 @@ Public Class Negocio
                  dgvProductos.CurrentCell = dgvProductos.Item(0, 3)
                  Invocar(frmTrp(), "dtgProds_KeyDown", dgvProductos, New KeyEventArgs(Keys.Delete))
                  Dim stRenglones As String = String.Join(";", dgvProductos.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(2).Value & "|" & r.Cells(3).Value).ToArray)
-                 Assert.Equal("P001|2|datos02 - TIENDA NORTE;P002|1|datos02 - TIENDA NORTE;P003|1|datos03 - BODEGA SUR", stRenglones)
+                 Assert.Equal("P001|2|datos02 - TIENDA NORTE;P002|3|datos02 - TIENDA NORTE;P003|1|datos03 - BODEGA SUR", stRenglones)
              End Sub)
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM datos02.traspasos WHERE Traspaso <> 11")))
 
@@ -160,14 +170,14 @@ Public Class Negocio
         Assert.Equal("23", Valor("SELECT Contenido FROM datos01.sistema WHERE Dato = 'ENTRADA'"))
         Assert.Equal(New Object() {12L, "datos01", 22L}, Tabla("SELECT Traspaso, Destino, Entrada FROM datos02.traspasos WHERE Traspaso <> 11").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is String, o, CObj(CLng(o)))).ToArray)
         Assert.Equal(23L, CLng(Valor("SELECT Entrada FROM datos03.traspasos WHERE Traspaso = 11")))
-        Assert.Equal("P001:2.00:1,P002:1.00:2", String.Join(",", Tabla("SELECT CONCAT(Producto, ':', Cantidad, ':', Partida) FROM datos02.traspasosdetalle WHERE IdKardex > 0 ORDER BY Partida").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray))
-        Assert.Equal("22:P001:2.00,22:P002:1.00,23:P003:1.00", String.Join(",", Tabla("SELECT CONCAT(Entrada, ':', Producto, ':', Cantidad) FROM datos01.entradasdetalle WHERE IdKardex > 0 ORDER BY Entrada, Partida").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray))
+        Assert.Equal("P001:2.00:1,P002:3.00:2", String.Join(",", Tabla("SELECT CONCAT(Producto, ':', Cantidad, ':', Partida) FROM datos02.traspasosdetalle WHERE IdKardex > 0 ORDER BY Partida").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray))
+        Assert.Equal("22:P001:2.00,22:P002:3.00,23:P003:1.00", String.Join(",", Tabla("SELECT CONCAT(Entrada, ':', Producto, ':', Cantidad) FROM datos01.entradasdetalle WHERE IdKardex > 0 ORDER BY Entrada, Partida").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray))
         Assert.Equal("datos02,datos03", String.Join(",", Tabla("SELECT EmpresaEnvia FROM datos01.entradas WHERE Entrada > 21 ORDER BY Entrada").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray))
 
         ' Stock: out of the sources, into the destination, where P003 was created.
-        Assert.Equal(New Decimal() {8D, 3D, 7D, 7D, 4D, 1D}, New Decimal() {Existencia("datos02", "P001"), Existencia("datos02", "P002"), Existencia("datos03", "P003"),
+        Assert.Equal(New Decimal() {8D, 1D, 7D, 7D, 6D, 1D}, New Decimal() {Existencia("datos02", "P001"), Existencia("datos02", "P002"), Existencia("datos03", "P003"),
                                                                          Existencia("datos01", "P001"), Existencia("datos01", "P002"), Existencia("datos01", "P003")})
-        Assert.Equal("10.00>8.00,4.00>3.00", String.Join(",", Tabla("SELECT CONCAT(ExistenciaAnterior, '>', ExistenciaActual) FROM datos02.historicoalmacen ORDER BY Id").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray))
+        Assert.Equal("10.00>8.00,4.00>1.00", String.Join(",", Tabla("SELECT CONCAT(ExistenciaAnterior, '>', ExistenciaActual) FROM datos02.historicoalmacen ORDER BY Id").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray))
         Assert.Equal(3L, CLng(Valor("SELECT COUNT(*) FROM datos01.historicoalmacen WHERE Entrada > 0 AND Motivo LIKE 'ENTRADA %'")))
         Assert.NotNull(Valor("SELECT FechaRegistro FROM datos01.productos WHERE Clave = 'P003'"))
     End Sub
