@@ -7,7 +7,7 @@ Imports System.IO
 ''' database; AddNewEdit and AgregaCampo gather the fields of the next INSERT or UPDATE.
 ''' </summary>
 Public Class BasesDD
-    Private Const DriverODBC As String = "MariaDB Unicode"
+    Friend Const DriverODBC As String = "MariaDB Unicode"
 
     Public cRuta As String = Space(0) 'Servidor; vacío es el equipo local
     Public cPuerto As Integer = 0 'Cero es el puerto por defecto
@@ -30,14 +30,21 @@ Public Class BasesDD
     ''' </summary>
     Friend Function CadenaConexion(ByVal objBdD As BasesDD, ByVal stBase As String) As String
         If objBdD Is Nothing Then objBdD = Me
-        Dim stServidor As String = Trim(objBdD.cRuta)
-        If stServidor = Space(0) Then stServidor = "localhost"
-        Dim stCadena As String = "DRIVER={" & DriverODBC & "};SERVER=" & stServidor & ";"
+        Dim stCadena As String = "DRIVER={" & DriverODBC & "};SERVER=" & objBdD.Servidor & ";"
         If objBdD.cPuerto > 0 Then stCadena &= "PORT=" & objBdD.cPuerto.ToString & ";"
         If Trim(stBase) <> Space(0) Then stCadena &= "DATABASE=" & Trim(stBase) & ";"
         stCadena &= "UID=" & objBdD.cUsuario & ";PWD={" & Replace(objBdD.cPassword, "}", "}}") & "};CHARSET=utf8mb4;OPTION=3;"
         Return stCadena
     End Function
+
+    ''' <summary>
+    ''' The server, or this machine when cRuta is empty.
+    ''' </summary>
+    Friend ReadOnly Property Servidor() As String
+        Get
+            Return If(Trim(cRuta) = Space(0), "localhost", Trim(cRuta))
+        End Get
+    End Property
 
     ''' <summary>
     ''' Opens cnn on the server of objBdD (or this one) and the database stBase (cMiBase when none

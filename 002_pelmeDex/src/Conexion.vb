@@ -212,8 +212,8 @@ Public Class Conexion
     ''' </summary>
     Public Sub GuardaEnODBCs(ByVal objBdD As BasesDD, ByVal stRuta As String)
         Using rkOrigen As RegistryKey = Registry.CurrentUser.CreateSubKey(stRuta)
-            rkOrigen.SetValue("Driver", "MariaDB Unicode")
-            rkOrigen.SetValue("Server", If(Trim(objBdD.cRuta) = Space(0), "localhost", objBdD.cRuta))
+            rkOrigen.SetValue("Driver", BasesDD.DriverODBC)
+            rkOrigen.SetValue("Server", objBdD.Servidor)
             rkOrigen.SetValue("Port", objBdD.cPuerto.ToString)
             rkOrigen.SetValue("Database", objBdD.cMiBase)
             rkOrigen.SetValue("User", objBdD.cUsuario)
@@ -227,7 +227,7 @@ Public Class Conexion
     Public Sub CrearODBCparaPZ(ByVal stNombre As String, ByVal objBdD As BasesDD)
         GuardaEnODBCs(objBdD, "Software\ODBC\ODBC.INI\" & stNombre)
         Using rkOrigenes As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources")
-            rkOrigenes.SetValue(stNombre, "MariaDB Unicode")
+            rkOrigenes.SetValue(stNombre, BasesDD.DriverODBC)
         End Using
     End Sub
 #End Region

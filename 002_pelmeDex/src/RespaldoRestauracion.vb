@@ -26,7 +26,7 @@ Public Class RespaldoRestauracion
     ''' </summary>
     Public Function Respaldar() As Boolean
         Dim stArchivo As String = RutaRespaldo & If(Right(RutaRespaldo, 1) = "\", "", "\") & ArchivoRespaldo & TipoDeArchivo
-        Dim stComando As String = """" & Ejecutable & """ --host=" & If(Trim(objBdD.cRuta) = Space(0), "localhost", objBdD.cRuta)
+        Dim stComando As String = """" & Ejecutable & """ --host=" & objBdD.Servidor
         If objBdD.cPuerto > 0 Then stComando &= " --port=" & objBdD.cPuerto.ToString
         stComando &= " --user=" & objBdD.cUsuario
         If objBdD.cPassword <> Space(0) Then stComando &= " --password=" & objBdD.cPassword
