@@ -1,15 +1,6 @@
 Imports OrdenesPdeBolsos
 
 Public Class CambioDeUsuario
-    Private Sub Ingresar(ByVal stUsuario As String, ByVal stPassword As String)
-        Responder(Function(f) f.Name = "frmIngreso",
-                  Sub(f)
-                      Buscar(f, Function(c) c.Name = "txtUsuario").Text = stUsuario
-                      Buscar(f, Function(c) c.Name = "txtPassword").Text = stPassword
-                      Boton(f, "&Aceptar").PerformClick()
-                  End Sub)
-    End Sub
-
     Private Function Visible(ByVal stBoton As String) As Boolean
         Dim blVisible As Boolean
         EnUI(Sub() blVisible = Buscar(Formas.MenuDashBoard, Function(c) c.Name = stBoton).Visible)

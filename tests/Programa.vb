@@ -48,18 +48,23 @@ Friend Module Programa
     End Property
 
     ''' <summary>
+    ''' The next login window gets this user and password.
+    ''' </summary>
+    Friend Sub Ingresar(ByVal stUsuario As String, ByVal stPassword As String)
+        Responder(Function(f) f.Name = "frmIngreso",
+                  Sub(f)
+                      Buscar(f, Function(c) c.Name = "txtUsuario").Text = stUsuario
+                      Buscar(f, Function(c) c.Name = "txtPassword").Text = stPassword
+                      Boton(f, "&Aceptar").PerformClick()
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Starts Main and answers its login window with the user given (none: the access file logs
     ''' in). True once the dashboard shows; False when Main ended without it.
     ''' </summary>
     Friend Function Arrancar(Optional ByVal stUsuario As String = "ADMIN", Optional ByVal stPassword As String = "ADMIN") As Boolean
-        If stUsuario IsNot Nothing Then
-            Responder(Function(f) f.Name = "frmIngreso",
-                      Sub(f)
-                          Buscar(f, Function(c) c.Name = "txtUsuario").Text = stUsuario
-                          Buscar(f, Function(c) c.Name = "txtPassword").Text = stPassword
-                          Boton(f, "&Aceptar").PerformClick()
-                      End Sub)
-        End If
+        If stUsuario IsNot Nothing Then Ingresar(stUsuario, stPassword)
         mainTerminado.Reset()
         EnUISinEsperar(Sub()
                            Try

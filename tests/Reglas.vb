@@ -160,11 +160,7 @@ Public Class Reglas
         Modulo.AsignaCodecs(deAU)
         Try
             ' A wrong password is told and asked again.
-            Responder(Function(f) f.Name = "frmIngreso", Sub(f)
-                                                             Buscar(f, Function(c) c.Name = "txtUsuario").Text = "ADMIN"
-                                                             Buscar(f, Function(c) c.Name = "txtPassword").Text = "OTRA"
-                                                             Boton(f, "&Aceptar").PerformClick()
-                                                         End Sub)
+            Ingresar("ADMIN", "OTRA")
             ResponderMensaje("Acceso denegado")
             Assert.True(Arrancar(), AvisosVistos())
             Assert.Contains("La contraseña es incorrecta", AvisosVistos())
