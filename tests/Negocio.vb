@@ -5,6 +5,7 @@ Imports OrdenesPdeBolsos
 ''' </summary>
 Public Class Negocio
     Private Sub Configurar(ByVal stPuntosDeVenta() As String, ByVal stBodegas() As String)
+        Programa.Sesion()
         Ejecutar("DELETE FROM bddtraspasos.configuracion WHERE Dato LIKE 'PDEV%' OR Dato LIKE 'BODEGA%'")
         For inI As Integer = 0 To stPuntosDeVenta.Length - 1
             Ejecutar("INSERT INTO bddtraspasos.configuracion (Dato, Contenido) VALUES (?, ?)", "PDEV " & (inI + 1), stPuntosDeVenta(inI))

@@ -60,6 +60,7 @@ Public Class Respaldos
 
     <Fact>
     Public Sub RestauraUnRespaldoSobreSuBase()
+        Programa.Sesion()
         Ejecutar("DELETE FROM bddtraspasos.encargados")
         Dim stIdent As String = Respaldar()
         Ejecutar("INSERT INTO bddtraspasos.encargados (Vendedor, PuntoDeVenta, NombreComercial) VALUES ('V02', 'datos01', 'TIENDA CENTRO')")

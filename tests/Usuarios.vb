@@ -25,6 +25,7 @@ Public Class Usuarios
 
     <Fact>
     Public Sub RegistraBuscaCambiaListaYBorra()
+        Programa.Sesion()
         Ejecutar("DELETE FROM bddtraspasos.usuarios WHERE Id > 1")
         AbrirCatalogo()
         ResponderMensaje("Nuevo usuario", "&Sí")
@@ -91,6 +92,7 @@ Public Class Usuarios
 
     <Fact>
     Public Sub AccesosContraseñaBodegasYArchivoDeAcceso()
+        Programa.Sesion()
         Ejecutar("DELETE FROM bddtraspasos.configuracion WHERE Dato LIKE 'BODEGA%'")
         Ejecutar("INSERT INTO bddtraspasos.configuracion (Dato, Contenido) VALUES ('BODEGA 1', 'datos02'), ('BODEGA 2', 'datos03')")
         Dim inId As Integer = CrearUsuario("LUCIA", "SOL", New String("N"c, 500))
