@@ -36,9 +36,7 @@ Public Class Impresion
         EnUI(Sub()
                  Dim deImpresiones As New clsImpresiones
                  deImpresiones.ImprimirEtiqCorrecta()
-                 deImpresiones = New clsImpresiones
                  deImpresiones.ImprimirEtiqIncorrecta()
-                 deImpresiones = New clsImpresiones
                  deImpresiones.ImprimirEtiquetaEmpaque()
                  stEjecuciones = String.Join(vbLf & "--" & vbLf, Formas.MenuDashBoard.AxCrRp.Ejecuciones.ToArray)
              End Sub)

@@ -25,7 +25,7 @@ Public Class clsImpresiones
             End If
         End With
 
-        deImpre = Nothing
+        deImpre = New clsImpresion
 
     End Sub
 
