@@ -54,6 +54,7 @@ Public Class frmAutoriz
                 txtPassword.Focus()
 
             End If
+            tbDatos.Close()
         Else
             txtUsuario.Focus()
         End If

@@ -125,6 +125,7 @@ Public Class frmBuscarPedido
 
             Label4.Text = dr(0)
             Label4.Visible = True
+            dr.Close()
 
         End If
 

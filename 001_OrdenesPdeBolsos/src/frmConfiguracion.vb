@@ -52,7 +52,7 @@ Public Class frmConfiguracion
         ' Str(n) puts a leading space before a positive number, so the key is "PDEV 1", not
         ' "PDEV1".
         While AbrirConsulta(Ayer, "configuracion WHERE Dato = '" & Dato & Str(n) & "' LIMIT 1", "Contenido", False)
-            If Ayer(0).ToString.ToLower = BaseDD.ToLower Then ExisteEnConf = True : Exit While
+            If Ayer(0).ToString.ToLower = BaseDD.ToLower Then ExisteEnConf = True : Ayer.Close() : Exit While
             n += 1
         End While
     End Function
@@ -81,6 +81,8 @@ Public Class frmConfiguracion
                     If Existe Then elCLbox.SetItemChecked(elCLbox.Items.Count - 1, True)
                 End If
             Loop
+            Ayer.Close()
+            If bdDat IsNot Nothing Then bdDat.Close()
         End If
     End Sub
     ''' <summary>
