@@ -78,7 +78,7 @@ Public Class frmBuscarPedido
         If dtpFechaF.Checked = True Then SumaWhereAnd(sSql, CambXXX("Fecha <= 'XXX'", Format(DateValue(dtpFechaF.Text), cApp.cPlantillaFecha)))
 
         ' Single quotes are doubled so the typed code stays inside the quoted literal.
-        If Not txtCliente.Text.Trim = Nothing Then SumaWhereAnd(sSql, CambXXX("Cliente = 'XXX'", txtCliente.Text.Replace("'", "''")))
+        If Not txtCliente.Text.Trim = Nothing Then SumaWhereAnd(sSql, CambXXX("Cliente = 'XXX'", txtCliente.Text.Trim.Replace("'", "''")))
 
         sSql = "pedidos" & sSql & " ORDER BY Fecha DESC"
 
