@@ -34,26 +34,34 @@ Public Class Negocio
     <Fact>
     Public Sub ConfiguracionGuardaPuntosDeVentaBodegasYRuta()
         Configurar(New String() {"datos03"}, New String() {})
-        Abrir("Configuracion", Function() Formas.frmConfiguracion)
-        EnUI(Sub()
-                 Dim frmConf As frmConfiguracion = Formas.frmConfiguracion
-                 Assert.Equal(New String() {"datos01   -   TIENDA CENTRO", "datos02   -   TIENDA NORTE", "datos03   -   BODEGA SUR"}, frmConf.clbPdeVs.Items.Cast(Of String).ToArray)
-                 Assert.Equal(New Integer() {2}, frmConf.clbPdeVs.CheckedIndices.Cast(Of Integer).ToArray)
-                 frmConf.clbPdeVs.SetItemChecked(2, False)
-                 frmConf.clbPdeVs.SetItemChecked(0, True)
-                 frmConf.clbPdeVs.SetItemChecked(1, True)
-                 frmConf.clbBodegas.SetItemChecked(1, True)
-                 frmConf.clbBodegas.SetItemChecked(2, True)
-                 frmConf.txtRuta.Text = RutaPZ
-                 Pulsar(frmConf.btnGrabar)
-             End Sub)
-        Assert.Equal("datos01,datos02", Configurados("PDEV"))
+        ' A database without trade name is listed, and saved, by its bare name.
+        Ejecutar("CREATE DATABASE IF NOT EXISTS datos04")
+        Try
+            Abrir("Configuracion", Function() Formas.frmConfiguracion)
+            EnUI(Sub()
+                     Dim frmConf As frmConfiguracion = Formas.frmConfiguracion
+                     Assert.Equal(New String() {"datos01   -   TIENDA CENTRO", "datos02   -   TIENDA NORTE", "datos03   -   BODEGA SUR", "datos04"}, frmConf.clbPdeVs.Items.Cast(Of String).ToArray)
+                     Assert.Equal(New Integer() {2}, frmConf.clbPdeVs.CheckedIndices.Cast(Of Integer).ToArray)
+                     frmConf.clbPdeVs.SetItemChecked(2, False)
+                     frmConf.clbPdeVs.SetItemChecked(0, True)
+                     frmConf.clbPdeVs.SetItemChecked(1, True)
+                     frmConf.clbPdeVs.SetItemChecked(3, True)
+                     frmConf.clbBodegas.SetItemChecked(1, True)
+                     frmConf.clbBodegas.SetItemChecked(2, True)
+                     frmConf.txtRuta.Text = RutaPZ
+                     Pulsar(frmConf.btnGrabar)
+                 End Sub)
+        Finally
+            Ejecutar("DROP DATABASE datos04")
+        End Try
+        Assert.Equal("datos01,datos02,datos04", Configurados("PDEV"))
         Assert.Equal("datos02,datos03", Configurados("BODEGA"))
         Assert.Equal(RutaPZ, New pelmeDex.DeINIs().LeeIni("Configuración", "RutaPZ", ArchivoIni))
     End Sub
 
     <Fact>
     Public Sub EncargadosSeGuardanSeMuevenYSeBorran()
+        RecargarPuntoDeVenta()
         Configurar(New String() {}, New String() {})
         ResponderMensaje("Error")
         Abrir("Encargados", Function() Formas.frmEncargados)

@@ -107,8 +107,9 @@ Public Class frmConfiguracion
                 S2 = CStr(elCLbox.CheckedItems(x))
 
                 ' The database name ends at the first space, before the "   -   " suffix added in
-                ' Leyer.
+                ' Leyer; an entry without the suffix is the bare name.
                 XInt = InStr(S2, Microsoft.VisualBasic.Strings.Space(1))
+                If XInt = 0 Then XInt = Len(S2) + 1
 
                 If XInt > 0 Then
                     S2 = vbLeft(S2, XInt - 1)
