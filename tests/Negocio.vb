@@ -70,29 +70,35 @@ Public Class Negocio
 
         Configurar(New String() {"datos01", "datos02"}, New String() {})
         Ejecutar("DELETE FROM bddtraspasos.encargados")
+        ' datos02's company has no trade name.
+        Ejecutar("DELETE FROM generalseldazo.empresas WHERE BaseDeDatos = 'datos02'")
         Abrir("Encargados", Function() Formas.frmEncargados)
         Dim frmEnc As Func(Of frmEncargados) = Function() Formas.frmEncargados
         EnUI(Sub()
-                 Assert.Equal(New String() {"datos01 - TIENDA CENTRO", "datos02 - TIENDA NORTE"}, frmEnc().cmbEmpresas.Items.Cast(Of String).ToArray)
+                 Assert.Equal(New String() {"datos01 - TIENDA CENTRO", "datos02"}, frmEnc().cmbEmpresas.Items.Cast(Of String).ToArray)
                  ' Only the sellers present in every point of sale, the first one included.
                  Assert.Equal(New String() {"V01" & ChrW(160) & "- ANA LÓPEZ", "V02" & ChrW(160) & "- BRUNO DÍAZ"}, frmEnc().cmbEncargados.Items.Cast(Of String).ToArray)
              End Sub)
-        ResponderMensaje("Confirme", "&Sí")
-        EnUI(Sub() Pulsar(frmEnc().cmdGrabar))
         ResponderMensaje("Confirme", "&Sí")
         EnUI(Sub()
                  frmEnc().cmbEmpresas.SelectedIndex = 1
                  Pulsar(frmEnc().cmdGrabar)
              End Sub)
+        Assert.Equal(New Object() {"V01", "datos02", ""}, Tabla("SELECT Vendedor, PuntoDeVenta, NombreComercial FROM bddtraspasos.encargados").Rows(0).ItemArray)
+        ResponderMensaje("Confirme", "&Sí")
+        EnUI(Sub()
+                 frmEnc().cmbEmpresas.SelectedIndex = 0
+                 Pulsar(frmEnc().cmdGrabar)
+             End Sub)
         Dim dtEncargados As DataTable = Tabla("SELECT Vendedor, PuntoDeVenta, NombreComercial FROM bddtraspasos.encargados")
         Assert.Equal(1, dtEncargados.Rows.Count)
-        Assert.Equal(New Object() {"V01", "datos02", "TIENDA NORTE"}, dtEncargados.Rows(0).ItemArray)
+        Assert.Equal(New Object() {"V01", "datos01", "TIENDA CENTRO"}, dtEncargados.Rows(0).ItemArray)
 
         ResponderMensaje("Atención", "&Sí")
         EnUI(Sub()
                  Dim dgvLista As DataGridView = frmEnc().dtgLista
                  Assert.Equal(1, dgvLista.RowCount)
-                 Assert.Equal("datos02 - TIENDA NORTE", dgvLista.Item(1, 0).Value)
+                 Assert.Equal("datos01 - TIENDA CENTRO", dgvLista.Item(1, 0).Value)
                  dgvLista.CurrentCell = dgvLista.Item(0, 0)
                  Invocar(frmEnc(), "dtgLista_KeyUp", dgvLista, New KeyEventArgs(Keys.Delete))
                  Assert.Equal(0, dgvLista.RowCount)

@@ -95,8 +95,9 @@ Public Class frmEncargados
         If SiOno(strMsgPregunta, "Confirme") Then
             sEtmp = cmbEmpresas.Text
             ' "pv1 - Tienda": iPos = 4, so the database is "pv1" and Mid from 7 gives "Tienda".
-            ' Database names must contain no spaces.
+            ' Database names must contain no spaces; "pv1" alone, with no trade name, gives "".
             iPos = InStr(sEtmp, Space(1))
+            If iPos = 0 Then iPos = Len(sEtmp) + 1
             sNomDBpv = Mid(sEtmp, iPos + 3)
             sEtmp = vbLeft(sEtmp, iPos - 1)
 
