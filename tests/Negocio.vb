@@ -175,6 +175,18 @@ Public Class Negocio
              End Sub)
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM datos02.traspasos WHERE Traspaso <> 11")))
 
+        ' With the stores out of reach nothing is saved, and the products stay to be saved again.
+        ResponderMensaje("Confirme", "&Sí")
+        ResponderMensaje("Base de datos")
+        ResponderMensaje("Base de datos")
+        EnUI(Sub()
+                 Dim stPassword As String = deBdD.cPassword
+                 deBdD.cPassword = "otra"
+                 Pulsar(frmTrp().btnGrabar)
+                 deBdD.cPassword = stPassword
+                 Assert.Equal(3, frmTrp().dtgProds.RowCount)
+             End Sub)
+        Assert.Contains("No fue posible conectar", AvisosVistos())
         ResponderMensaje("Confirme", "&Sí")
         EnUI(Sub() Pulsar(frmTrp().btnGrabar))
         Assert.DoesNotContain("INESPERADO", AvisosVistos())

@@ -657,6 +657,7 @@ Public Class frmTraspaso
     Dim entCnnPZ As New Odbc.OdbcConnection
     Dim clnP As New Collection, clnC As New Collection
     Dim inFolioSalida As Integer
+    Dim inI As Short
 
     With entBdD
       .cMiBase = baseDD
@@ -672,8 +673,8 @@ Public Class frmTraspaso
       .cUsuario = deBdD.cUsuario
 
 
-      ' If either database fails to open, nothing is written for this source store and no message
-      ' is shown.
+      ' If either database fails to open, AbrirBdD tells so, nothing is written for this source
+      ' store and its products stay in the grid; once written, they leave it.
       If .AbrirBdD(entCnnPZ, trpBdD, prBaseDDentrada) Then
         If entBdD.AbrirBdD(trpCnnPZ, entBdD, baseDD) Then
           ' GenerarTraspaso must run first. Its SusProductos call fills clnP and clnC, and
@@ -681,6 +682,9 @@ Public Class frmTraspaso
           ' empty.
           inFolioSalida = GenerarTraspaso(entBdD, trpCnnPZ, baseDD, clnP, clnC)
           GenerarEntrada(trpBdD, entCnnPZ, baseDD, clnP, clnC, inFolioSalida, entBdD, trpCnnPZ)
+          For inI = dtgProds.RowCount - 1 To 0 Step -1
+            If EsLaEmpresa(dtgProds.Item(3, inI).Value, baseDD) Then dtgProds.Rows.RemoveAt(inI)
+          Next
         End If
       End If
       ' Both connections are closed whether or not they were opened.
@@ -691,8 +695,8 @@ Public Class frmTraspaso
 #End Region
 
   ''' <summary>
-  ''' One transfer pair is saved per source store. The form is reset afterwards even if a store
-  ''' could not be opened.
+  ''' One transfer pair is saved per source store. The form is reset once every store is saved;
+  ''' the products of a store that could not be opened stay, to be saved again.
   ''' </summary>
   Private Sub GrabarTraspasos()
     Dim clnColec As New Collection
@@ -701,7 +705,7 @@ Public Class frmTraspaso
     For inI = 1 To clnColec.Count
       GenerarMovimientos(clnColec.Item(inI))
     Next
-    Inicia()
+    If dtgProds.RowCount = 0 Then Inicia()
   End Sub
 #End Region
 
