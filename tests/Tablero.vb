@@ -59,12 +59,24 @@ Public Class Tablero
         Ejecutar("DELETE FROM bddtraspasos.archivosvarios WHERE NombreArchivo = ?", "nota de O'Brien.txt")
         Dim stArchivo As String = Path.Combine(RutaPrograma, "SubirArchivos", "nota de O'Brien.txt")
         File.WriteAllText(stArchivo, "primera")
+        ' Session ids past 32767 are closed too.
+        Ejecutar("ALTER TABLE bddtraspasos.usuariosconectados AUTO_INCREMENT = 40000")
         Assert.True(Arrancar(), AvisosVistos())
         Assert.False(File.Exists(stArchivo))
         Assert.Equal("primera", Text.Encoding.UTF8.GetString(CType(Valor("SELECT Archivo FROM bddtraspasos.archivosvarios WHERE NombreArchivo = ?", "nota de O'Brien.txt"), Byte())))
         Dim inSesion As Integer
         EnUI(Sub() inSesion = Menu.prIdIngreso)
         Assert.Equal(1, CInt(Valor("SELECT Conectado FROM bddtraspasos.usuariosconectados WHERE Id = ?", inSesion)))
+        ' At the first activation, with no crystl32.ocx installed, the stored Crystal files (none
+        ' here) are sought and their absence told.
+        File.Move("/crystl32.ocx", "/crystl32.ocx.aparte")
+        Try
+            ResponderMensaje("Alerta")
+            EnUI(Sub() Activar(Menu))
+        Finally
+            File.Move("/crystl32.ocx.aparte", "/crystl32.ocx")
+        End Try
+        Assert.Contains("necesita la versión 4.6 de Crystal Reports", AvisosVistos())
         Programa.Cerrar()
         Assert.Equal(0, CInt(Valor("SELECT Conectado FROM bddtraspasos.usuariosconectados WHERE Id = ?", inSesion)))
 

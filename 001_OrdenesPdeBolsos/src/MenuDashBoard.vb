@@ -51,8 +51,7 @@ Public Class MenuDashBoard
     Private Sub DashBoard_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         CierraBdD()
         Dim Cnx As New pelmeDex.Conexion
-        ' CShort throws an OverflowException if the session id is above 32767.
-        Cnx.RegistraSalida(deBdD, cApp.cnnBdD, CShort(prIdIngreso), cApp.cPlantillaFecha)
+        Cnx.RegistraSalida(deBdD, cApp.cnnBdD, prIdIngreso, cApp.cPlantillaFecha)
         Cnx = Nothing
     End Sub
 
@@ -328,10 +327,11 @@ Public Class MenuDashBoard
     ''' </summary>
     Private Sub CompruebaCrysRep()
         Const lcVer As String = "463714"
-        ' GetVersionInfo throws if crystl32.ocx is not in the system folder.
-        Dim lVersionCrys As String = _
+        ' With no crystl32.ocx in the system folder, or no version in it, the version is empty.
+        Dim lVersionCrys As String = Nothing
+        If IO.File.Exists(System.Environment.SystemDirectory & "\" & "crystl32.ocx") Then lVersionCrys = _
         FileVersionInfo.GetVersionInfo(System.Environment.SystemDirectory _
-        & "\" & "crystl32.ocx").FileVersion.ToString
+        & "\" & "crystl32.ocx").FileVersion
         Dim colArchivos As New Collection
         colArchivos.Add("crpe32.DLL")
         colArchivos.Add("CRXLAT32.DLL")
