@@ -396,7 +396,6 @@ Public Class MenuDashBoard
                     End If
                 End If
             End If
-            lbHayArchivosIguales = False
             Arch = Dir(rutDeArchivo & "*.*", vbNormal)
             Do
                 ' Keeps the window responsive while deleting.
