@@ -126,8 +126,8 @@ Public Class MenuDashBoard
             cApp.Efec.EnGotFocus = CType(deBdD.LeeDato("EnGotFocus", cApp.cnnBdD, "configuracion"), Color)
             '
             cApp.Efec.MsgBxColorMensaje = CType(deBdD.LeeDato("MsgBColorMensaje", cApp.cnnBdD, "configuracion"), Color)
-            cApp.Efec.MsgBxDegradadoFinal = CType(deBdD.LeeDato("MsgBDegradadoInicial", cApp.cnnBdD, "configuracion"), Color)
-            cApp.Efec.MsgBxDegradadoInicial = CType(deBdD.LeeDato("MsgBDegradadoFinal", cApp.cnnBdD, "configuracion"), Color)
+            cApp.Efec.MsgBxDegradadoFinal = CType(deBdD.LeeDato("MsgBDegradadoFinal", cApp.cnnBdD, "configuracion"), Color)
+            cApp.Efec.MsgBxDegradadoInicial = CType(deBdD.LeeDato("MsgBDegradadoInicial", cApp.cnnBdD, "configuracion"), Color)
             cApp.Efec.MsgBxColorTitulo = CType(deBdD.LeeDato("MsgBColorTitulo", cApp.cnnBdD, "configuracion"), Color)
             cApp.Efec.MsgBxLetrasTitulo = CType(deBdD.LeeDato("MsgBLetrasTitulo", cApp.cnnBdD, "configuracion"), Color)
             '
@@ -181,7 +181,7 @@ Public Class MenuDashBoard
     ''' </summary>
     Private Sub DegradarObj(ByVal Objeto As Object, ByVal Evento As System.Windows.Forms.PaintEventArgs)
         Dim Efec As New pelmeDex.Efectos
-        Efec.Degradado(pnlPrincipal, Evento, cApp.Efec.ColorSuave, cApp.Efec.ColorFuerte, Drawing2D.LinearGradientMode.Horizontal)
+        Efec.Degradado(Objeto, Evento, cApp.Efec.ColorSuave, cApp.Efec.ColorFuerte, Drawing2D.LinearGradientMode.Horizontal)
     End Sub
 
     ''' <summary>
