@@ -73,9 +73,13 @@ Public Class Respaldos
         Elegir(stConEñe)
         ResponderMensaje("Alerta")
         Elegir(stRespaldo)
-        ResponderMensaje("Restaurar información", "&Sí")
-        ' The restore runner works, and closes itself, once activated.
-        Responder(Function(f) TypeOf f Is pelmeDex.frmRestauracion, AddressOf Activar)
+        ' The restore runner works, and closes itself, once activated; twice, as the first
+        ' restore fails.
+        For inVez As Integer = 1 To 2
+            ResponderMensaje("Restaurar información", "&Sí")
+            Responder(Function(f) TypeOf f Is pelmeDex.frmRestauracion, AddressOf Activar)
+        Next
+        ResponderMensaje("Alerta")
         Dim stDescripcion As String = Nothing
         Responder(Function(f) f.Name = "frmRestauracion" AndAlso TypeOf f Is frmRestauracion,
                   Sub(f)
@@ -85,12 +89,17 @@ Public Class Respaldos
                       Pulsar(frmRest.btnBuscar)
                       Assert.Equal("Base de datos a restaurar: bddtraspasos" & vbCrLf & "Respaldo efectuado el " &
                                    Format(dtRespaldo, "dd/MMM/yyyy") & " a las " & Format(dtRespaldo, "HH:mm") & " hrs.", frmRest.lblDescripcion.Text)
+                      ' A backup gone by then makes the restore tool fail, which is told.
+                      File.Move(stRespaldo, stRespaldo & ".aparte")
+                      Pulsar(frmRest.btnProceder)
+                      File.Move(stRespaldo & ".aparte", stRespaldo)
                       Pulsar(frmRest.btnProceder)
                       stDescripcion = frmRest.lblDescripcion.Text
                       frmRest.Close()
                   End Sub)
         PulsarMenu("Restauracion")
         Assert.Contains("caracteres especiales ( ñ )", AvisosVistos())
+        Assert.Contains("La restauración terminó con el código 1", AvisosVistos())
         Assert.Contains("Base de datos actualizada.", stDescripcion)
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM bddtraspasos.encargados")))
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM information_schema.SCHEMATA WHERE SCHEMA_NAME = 'aabddtraspasos'")))

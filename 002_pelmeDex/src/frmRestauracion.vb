@@ -54,6 +54,10 @@ Public Class frmRestauracion
             lblMonitor.Text &= elDump & vbNewLine
             lblMonitor.Text &= "Id del proceso " & objProcess.Id.ToString & vbNewLine
             lblMonitor.Text &= "Finalizado a las " & objProcess.ExitTime.ToLongTimeString
+            If objProcess.ExitCode <> 0 Then
+                mvError = "Error:" & vbNewLine & "La restauración terminó con el código" & Str(objProcess.ExitCode)
+                byRetorno = 3
+            End If
             objProcess.Close()
         Catch ex As Exception
             lblMonitor.Text = "Error:" & vbNewLine & ex.Message
