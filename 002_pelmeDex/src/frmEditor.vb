@@ -259,7 +259,7 @@ Public Class frmEditor
 
 
     Private Sub AdvRTB_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles artEditor.KeyPress
-        If Asc(e.KeyChar) = Keys.Tab Then
+        If Asc(e.KeyChar) = Keys.Tab AndAlso Not e.Handled Then
             SendKeys.Send(Space(prTabulador)) : e.Handled = True
         End If
     End Sub
