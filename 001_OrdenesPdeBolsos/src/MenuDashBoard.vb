@@ -328,10 +328,9 @@ Public Class MenuDashBoard
     Private Sub CompruebaCrysRep()
         Const lcVer As String = "463714"
         ' With no crystl32.ocx in the system folder, or no version in it, the version is empty.
+        Dim lcOcx As String = System.Environment.SystemDirectory & "\" & "crystl32.ocx"
         Dim lVersionCrys As String = Nothing
-        If IO.File.Exists(System.Environment.SystemDirectory & "\" & "crystl32.ocx") Then lVersionCrys = _
-        FileVersionInfo.GetVersionInfo(System.Environment.SystemDirectory _
-        & "\" & "crystl32.ocx").FileVersion
+        If IO.File.Exists(lcOcx) Then lVersionCrys = FileVersionInfo.GetVersionInfo(lcOcx).FileVersion
         Dim colArchivos As New Collection
         colArchivos.Add("crpe32.DLL")
         colArchivos.Add("CRXLAT32.DLL")
