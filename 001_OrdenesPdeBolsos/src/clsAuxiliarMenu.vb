@@ -31,48 +31,44 @@ Public Class clsAuxiliarMenu
 
     End Sub
 
-    Public Sub CrearBotones(ByVal ElDachiBoarr As pelmeDex.DashBoard)
-
-        Dim dBr As pelmeDex.DashBoard = ElDachiBoarr
+    Public Sub CrearBotones(ByVal ElDashBoard As pelmeDex.DashBoard)
 
         '--Propiedades
-        dBr.AltoBoton = 40
-        dBr.MouseOverBackColor = MenuDashBoard.pctLogo.BackColor
-        dBr.ColorFondo = Color.Transparent
-        dBr.ColorLetras = Color.Black
-        dBr.EspaciosAntesDelTexto = 10
-        dBr.Font = New Font("Microsoft Sans Serif", 10)
-        dBr.FormularioDB = MenuDashBoard
-        dBr.ListaDeImagenes = MenuDashBoard.ImageList1
-        dBr.Margen = 20
-        dBr.ObjetoDeProcedimientos = Me
-        dBr.PanelLogo = "pnlLogo"
-        dBr.PanelMenu = "pnlPrincipal"
-        dBr.PanelPrincipal = "panelCompleto"
-        dBr.PaddingIzquierdo = 25
-        dBr.SeparacionBotones = 5
+        ElDashBoard.AltoBoton = 40
+        ElDashBoard.MouseOverBackColor = MenuDashBoard.pctLogo.BackColor
+        ElDashBoard.ColorFondo = Color.Transparent
+        ElDashBoard.ColorLetras = Color.Black
+        ElDashBoard.EspaciosAntesDelTexto = 10
+        ElDashBoard.Font = New Font("Microsoft Sans Serif", 10)
+        ElDashBoard.FormularioDB = MenuDashBoard
+        ElDashBoard.ListaDeImagenes = MenuDashBoard.ImageList1
+        ElDashBoard.Margen = 20
+        ElDashBoard.ObjetoDeProcedimientos = Me
+        ElDashBoard.PanelLogo = "pnlLogo"
+        ElDashBoard.PanelMenu = "pnlPrincipal"
+        ElDashBoard.PanelPrincipal = "panelCompleto"
+        ElDashBoard.PaddingIzquierdo = 25
+        ElDashBoard.SeparacionBotones = 5
 
         '-- Creando los botones
-        dBr.CrearBoton(Accede(1, False), "Catálogos...", "Catalogos", True, 0, Nothing)
+        ElDashBoard.CrearBoton(Accede(1, False), "Catálogos...", "Catalogos", True, 0, Nothing)
 
-        dBr.CrearBoton(Accede(3, False), "Usuarios", "CatUsuarios", False, 1, "CatalogoUsuarios")
+        ElDashBoard.CrearBoton(Accede(3, False), "Usuarios", "CatUsuarios", False, 1, "CatalogoUsuarios")
 
-        dBr.CrearBoton(Accede(14, False), "Encargados", "Encargados", True, 13, "Encargados")
-        dBr.CrearBoton(Accede(15, False), "Traspasos", "Traspasos", True, 10, "Traspasos")
+        ElDashBoard.CrearBoton(Accede(14, False), "Encargados", "Encargados", True, 13, "Encargados")
+        ElDashBoard.CrearBoton(Accede(15, False), "Traspasos", "Traspasos", True, 10, "Traspasos")
 
 
-        dBr.CrearBoton(Accede(10, False), "Respaldo/restauración", "RespaldoRestauracion", True, 5, Nothing)
+        ElDashBoard.CrearBoton(Accede(10, False), "Respaldo/restauración", "RespaldoRestauracion", True, 5, Nothing)
 
-        dBr.CrearBoton(Accede(11, False), "Respaldo", "Respaldo", False, 6, "Respaldo")
-        dBr.CrearBoton(Accede(12, False), "Restauración", "Restauracion", False, 7, "Restauracion")
+        ElDashBoard.CrearBoton(Accede(11, False), "Respaldo", "Respaldo", False, 6, "Respaldo")
+        ElDashBoard.CrearBoton(Accede(12, False), "Restauración", "Restauracion", False, 7, "Restauracion")
 
-        dBr.CrearBoton(Accede(13, False), "Configuración", "Configuracion", True, 8, "Configuracion")
+        ElDashBoard.CrearBoton(Accede(13, False), "Configuración", "Configuracion", True, 8, "Configuracion")
 
-        dBr.CrearBoton(True, "Cambio de usuario", "CambioUsuario", True, 9, "CambioUsuario")
+        ElDashBoard.CrearBoton(True, "Cambio de usuario", "CambioUsuario", True, 9, "CambioUsuario")
 
-        dBr.CrearBoton(True, "Salir del programa", "Salida", True, 3, "Salir")
-
-        dBr = Nothing
+        ElDashBoard.CrearBoton(True, "Salir del programa", "Salida", True, 3, "Salir")
 
     End Sub
 
@@ -140,37 +136,37 @@ Public Class clsAuxiliarMenu
 
     End Sub
 
-    Public Sub Configuracion(ByVal NombreBotonzuco As String)
+    Public Sub Configuracion(ByVal NombreBoton As String)
 
         AbrirFormulario(frmConfiguracion)
 
     End Sub
 
-    Public Sub Encargados(ByVal NombreBotonzuco As String)
+    Public Sub Encargados(ByVal NombreBoton As String)
 
         AbrirFormulario(frmEncargados)
 
     End Sub
 
-    Public Sub Traspasos(ByVal NombreBotonzuco As String)
+    Public Sub Traspasos(ByVal NombreBoton As String)
 
         AbrirFormulario(frmTraspaso)
 
     End Sub
 
-    Public Sub Respaldo(ByVal NombreBotonzuco As String)
+    Public Sub Respaldo(ByVal NombreBoton As String)
 
         frmRespaldo.ShowDialog(MenuDashBoard)
 
     End Sub
 
-    Public Sub Restauracion(ByVal NombreBotonzuco As String)
+    Public Sub Restauracion(ByVal NombreBoton As String)
 
         frmRestauracion.ShowDialog(MenuDashBoard)
 
     End Sub
 
-    Public Sub Salir(ByVal NombreBotonzuco As String)
+    Public Sub Salir(ByVal NombreBoton As String)
 
         End
 
