@@ -56,7 +56,7 @@ Module Modulo
 
         Dim cnnBdD As OdbcConnection 'Conexión de la base de datos de la aplicación
         Dim cnnPZ As OdbcConnection 'Conexión a Base de Datos de Punto Zero
-        Dim VesionTablas As Byte  'Version de las tablas
+        Dim VersionTablas As Byte  'Version de las tablas
 
         Dim cFormatoFechaEd As String 'Formatio para editar fechas
         Dim cFormatoFechaLe As String 'Formatio para leer fechas
@@ -115,7 +115,7 @@ Module Modulo
         'Esta es la version de la aplicación
         cApp.VersionPrograma = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & "." & My.Application.Info.Version.Revision
 
-        ' This sets cApp.VesionTablas, so it must run before SiCreaTablas.
+        ' This sets cApp.VersionTablas, so it must run before SiCreaTablas.
         VersionDeLasTablas() 'Establece la versión de las tablas (GLOBAL) del módulo SuModulo.vb (Si se llega a actualizar la versión, entonces NO OLVIDE actualizarla en dicha rutina !!!
 
         cApp.EditarFormato = False 'Verdadero cuando se está ajustando el formato del control actual (para editar o normal)

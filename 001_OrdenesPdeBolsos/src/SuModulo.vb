@@ -29,7 +29,7 @@ Module SuModulo
     ''' Update when the table layout changes.
     ''' </summary>
     Public Sub VersionDeLasTablas()
-        cApp.VesionTablas = 1
+        cApp.VersionTablas = 1
     End Sub
 
 End Module

@@ -9,11 +9,11 @@ Public Class clsTablas
         If AbrirBdD(True, False) Then
             ' byVersion is only set inside CreaTablas. Called on its own, this compares
             ' against 0. The stored version is only raised, never lowered.
-            If byVersion < Modulo.cApp.VesionTablas Then
+            If byVersion < Modulo.cApp.VersionTablas Then
                 'Actualiza la versión de las tablas
                 If AbrirBdD(True, False) Then
                     RefrescaAviso(lblSplash, "Actualizando versión de base de datos")
-                    deBdD.GrabaDato("VersionTablas", Modulo.cApp.VesionTablas, Modulo.cApp.cnnBdD, "configuracion")
+                    deBdD.GrabaDato("VersionTablas", Modulo.cApp.VersionTablas, Modulo.cApp.cnnBdD, "configuracion")
                 End If
             End If
         End If
