@@ -541,7 +541,7 @@ Module Modulo
     ''' returns the result of Mostrar instead.
     ''' </summary>
     Public Function jlMsgBox(ByVal stAviso As String, ByVal stTitulo As String, Optional ByVal Botones() As String = Nothing, Optional ByVal Icono As MessageBoxIcon = Nothing, Optional ByVal bySegundos As Byte = 0, Optional ByVal BotonDefault As Byte = 1, Optional ByVal BotonCancel As Byte = 2, Optional ByVal blRetNumBoton As Boolean = True) As String
-        Dim deMsgBox As New pelmeDex.MsgBoxJL, blRetorno As String
+        Dim deMsgBox As New pelmeDex.MsgBoxJL, stRetorno As String
         With deMsgBox
             .Titulo = stTitulo
             .Mensaje = stAviso
@@ -564,10 +564,10 @@ Module Modulo
                     .AgregarBoton(stBoton)
                 Next
             End If
-            blRetorno = .Mostrar
-            If blRetNumBoton Then blRetorno = .NumeroBoton
+            stRetorno = .Mostrar
+            If blRetNumBoton Then stRetorno = .NumeroBoton
         End With
-        Return blRetorno
+        Return stRetorno
     End Function
 
     Public Function jlVal(ByVal stCantidad As String) As Double
