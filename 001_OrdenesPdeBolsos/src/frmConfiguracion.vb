@@ -3,8 +3,8 @@ Imports pelmeDex
 Imports System.Windows.Forms.Keys
 Public Class frmConfiguracion
     Private Sub frmConfiguracion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Leyer("PDEV", clbPdeVs)
-        Leyer("BODEGA", clbBodegas)
+        Leer("PDEV", clbPdeVs)
+        Leer("BODEGA", clbBodegas)
 
         Dim cEfectos As New clsEfectos
         Dim cINI As New DeINIs
@@ -36,8 +36,8 @@ Public Class frmConfiguracion
         cRuta = Replace(cRuta, "\", "\\")
         cINI.EscribeIni("Configuración", "RutaPZ", txtRuta.Text, cApp.cElINI)
 
-        Grabare("PDEV", clbPdeVs)
-        Grabare("BODEGA", clbBodegas)
+        Grabar("PDEV", clbPdeVs)
+        Grabar("BODEGA", clbBodegas)
         cINI = Nothing
         Close()
     End Sub
@@ -46,13 +46,13 @@ Public Class frmConfiguracion
     ''' stored name to BaseDD ignoring case.
     ''' </summary>
     Private Function ExisteEnConf(ByVal Dato As String, ByVal BaseDD As String) As Boolean
-        Dim Ayer As OdbcDataReader = Nothing
+        Dim drConfig As OdbcDataReader = Nothing
         Dim n As Byte = 1
         ExisteEnConf = False
         ' Str(n) puts a leading space before a positive number, so the key is "PDEV 1", not
         ' "PDEV1".
-        While AbrirConsulta(Ayer, "configuracion WHERE Dato = '" & Dato & Str(n) & "' LIMIT 1", "Contenido", False)
-            If Ayer(0).ToString.ToLower = BaseDD.ToLower Then ExisteEnConf = True : Ayer.Close() : Exit While
+        While AbrirConsulta(drConfig, "configuracion WHERE Dato = '" & Dato & Str(n) & "' LIMIT 1", "Contenido", False)
+            If drConfig(0).ToString.ToLower = BaseDD.ToLower Then ExisteEnConf = True : drConfig.Close() : Exit While
             n += 1
         End While
     End Function
@@ -60,17 +60,17 @@ Public Class frmConfiguracion
     ''' Lists the server databases whose names start with "datos" and checks those already recorded
     ''' under laConfig.
     ''' </summary>
-    Private Sub Leyer(ByVal laConfig As String, ByVal elCLbox As CheckedListBox)
+    Private Sub Leer(ByVal laConfig As String, ByVal elCLbox As CheckedListBox)
         Dim Existe As Boolean
         Dim bdDat As OdbcDataReader
-        Dim Ayer As OdbcDataReader = Nothing
+        Dim drBases As OdbcDataReader = Nothing
         bdDat = Nothing
         Dim cBdd As String = Nothing
         If AbrirBdD(True, False) Then
-            deBdD.EjecutarConsulta(Ayer, cApp.cnnBdD, "SHOW DATABASES")
-            Do While Ayer.Read
-                If vbLeft(CStr(Ayer(0)), 5).ToLower = "datos".ToLower Then
-                    cBdd = CStr(Ayer(0))
+            deBdD.EjecutarConsulta(drBases, cApp.cnnBdD, "SHOW DATABASES")
+            Do While drBases.Read
+                If vbLeft(CStr(drBases(0)), 5).ToLower = "datos".ToLower Then
+                    cBdd = CStr(drBases(0))
                     ' Must run before cBdd gets the trade-name suffix, since the stored value is
                     ' the bare database name.
                     Existe = ExisteEnConf(laConfig, cBdd)
@@ -81,22 +81,22 @@ Public Class frmConfiguracion
                     If Existe Then elCLbox.SetItemChecked(elCLbox.Items.Count - 1, True)
                 End If
             Loop
-            Ayer.Close()
+            drBases.Close()
             If bdDat IsNot Nothing Then bdDat.Close()
         End If
     End Sub
     ''' <summary>
     ''' Replaces every numbered key for laConfig with the checked databases.
     ''' </summary>
-    Private Sub Grabare(ByVal laConfig As String, ByVal elCLbox As CheckedListBox)
+    Private Sub Grabar(ByVal laConfig As String, ByVal elCLbox As CheckedListBox)
         Dim n, x As Byte
-        Dim Ayer As OdbcDataReader = Nothing
+        Dim drConfig As OdbcDataReader = Nothing
         n = 1
 
-        Dim XInt As Int16 = 0
-        Dim S2 As String = Nothing
+        Dim inPos As Int16 = 0
+        Dim stBaseDD As String = Nothing
         ' Deletion stops at the first gap in the numbering, so keys past a gap stay.
-        While AbrirConsulta(Ayer, "configuracion WHERE Dato = '" & laConfig & Str(n) & "' LIMIT 1", "*", False)
+        While AbrirConsulta(drConfig, "configuracion WHERE Dato = '" & laConfig & Str(n) & "' LIMIT 1", "*", False)
             deBdD.EjecutarSQL(deBdD, "DELETE FROM configuracion WHERE Dato = '" & laConfig & Str(n) & "'", True)
             n += 1
         End While
@@ -104,16 +104,16 @@ Public Class frmConfiguracion
             ' Numbering restarts at 1 so the saved keys have no gaps.
             n = 1
             For x = 0 To elCLbox.CheckedItems.Count - 1
-                S2 = CStr(elCLbox.CheckedItems(x))
+                stBaseDD = CStr(elCLbox.CheckedItems(x))
 
                 ' The database name ends at the first space, before the "   -   " suffix added in
-                ' Leyer; an entry without the suffix is the bare name.
-                XInt = InStr(S2, Microsoft.VisualBasic.Strings.Space(1))
-                If XInt = 0 Then XInt = Len(S2) + 1
+                ' Leer; an entry without the suffix is the bare name.
+                inPos = InStr(stBaseDD, Microsoft.VisualBasic.Strings.Space(1))
+                If inPos = 0 Then inPos = Len(stBaseDD) + 1
 
-                If XInt > 0 Then
-                    S2 = vbLeft(S2, XInt - 1)
-                    deBdD.IniciaDato(laConfig & Str(n), S2, "C", "Punto de venta " + n.ToString, cApp.cnnBdD, "configuracion")
+                If inPos > 0 Then
+                    stBaseDD = vbLeft(stBaseDD, inPos - 1)
+                    deBdD.IniciaDato(laConfig & Str(n), stBaseDD, "C", "Punto de venta " + n.ToString, cApp.cnnBdD, "configuracion")
                     n += 1
                 Else
                     Continue For
