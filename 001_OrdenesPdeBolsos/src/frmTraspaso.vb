@@ -645,10 +645,10 @@ Public Class frmTraspaso
 
 #Region "Cuerpo"
   ''' <summary>
-  ''' Despite the names, entCnnPZ is opened by trpBdD on the destination store and trpCnnPZ by
-  ''' entBdD on the source store. The transfer-out is written through entBdD/trpCnnPZ and the
-  ''' receipt through trpBdD/entCnnPZ. The source pair is also passed into GenerarEntrada so it can
-  ''' stamp the entry folio on the transfer-out.
+  ''' entBdD/entCnnPZ open the destination store and trpBdD/trpCnnPZ the source store. The
+  ''' transfer-out is written through trpBdD/trpCnnPZ and the receipt through entBdD/entCnnPZ. The
+  ''' source pair is also passed into GenerarEntrada so it can stamp the entry folio on the
+  ''' transfer-out.
   ''' </summary>
   Private Sub GenerarMovimientos(ByVal baseDD As String)
     Dim trpBdD As New pelmeDex.BasesDD
@@ -659,14 +659,14 @@ Public Class frmTraspaso
     Dim inFolioSalida As Integer
     Dim inI As Short
 
-    With entBdD
+    With trpBdD
       .cMiBase = baseDD
       .cPassword = deBdD.cPassword
       .cPuerto = deBdD.cPuerto
       .cUsuario = deBdD.cUsuario
     End With
 
-    With trpBdD
+    With entBdD
       .cMiBase = prBaseDDentrada
       .cPassword = deBdD.cPassword
       .cPuerto = deBdD.cPuerto
@@ -675,13 +675,13 @@ Public Class frmTraspaso
 
       ' If either database fails to open, AbrirBdD tells so, nothing is written for this source
       ' store and its products stay in the grid; once written, they leave it.
-      If .AbrirBdD(entCnnPZ, trpBdD, prBaseDDentrada) Then
-        If entBdD.AbrirBdD(trpCnnPZ, entBdD, baseDD) Then
+      If .AbrirBdD(entCnnPZ, entBdD, prBaseDDentrada) Then
+        If trpBdD.AbrirBdD(trpCnnPZ, trpBdD, baseDD) Then
           ' GenerarTraspaso must run first. Its SusProductos call fills clnP and clnC, and
           ' GenerarEntrada reads those same collections; run alone, GenerarEntrada would get them
           ' empty.
-          inFolioSalida = GenerarTraspaso(entBdD, trpCnnPZ, baseDD, clnP, clnC)
-          GenerarEntrada(trpBdD, entCnnPZ, baseDD, clnP, clnC, inFolioSalida, entBdD, trpCnnPZ)
+          inFolioSalida = GenerarTraspaso(trpBdD, trpCnnPZ, baseDD, clnP, clnC)
+          GenerarEntrada(entBdD, entCnnPZ, baseDD, clnP, clnC, inFolioSalida, trpBdD, trpCnnPZ)
           For inI = dtgProds.RowCount - 1 To 0 Step -1
             If EsLaEmpresa(dtgProds.Item(3, inI).Value, baseDD) Then dtgProds.Rows.RemoveAt(inI)
           Next
@@ -689,7 +689,7 @@ Public Class frmTraspaso
       End If
       ' Both connections are closed whether or not they were opened.
       .CerrarBdD(entCnnPZ)
-      entBdD.CerrarBdD(trpCnnPZ)
+      trpBdD.CerrarBdD(trpCnnPZ)
     End With
   End Sub
 #End Region
