@@ -270,10 +270,10 @@ Public Class frmTraspaso
     ElseIf e.KeyCode = Keys.Enter Then
       If dtgProds.CurrentCell IsNot Nothing AndAlso dtgProds.CurrentCell.ColumnIndex <> 2 Then
         Dim stProducto, stDescripcion As String
-        Dim dbCantidad As String
+        Dim stCantidad As String
         stProducto = dtgProds.Item(0, dtgProds.CurrentRow.Index).Value
         stDescripcion = dtgProds.Item(1, dtgProds.CurrentRow.Index).Value
-        dbCantidad = dtgProds.Item(2, dtgProds.CurrentRow.Index).Value
+        stCantidad = dtgProds.Item(2, dtgProds.CurrentRow.Index).Value
       End If
     End If
   End Sub
