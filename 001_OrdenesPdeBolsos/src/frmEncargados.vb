@@ -86,34 +86,34 @@ Public Class frmEncargados
     Private Sub cmdGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGrabar.Click
         Dim rEnc As OdbcDataReader = Nothing
         Dim strMsgPregunta As String
-        Dim sEtmp As String, sNomDBpv As String, sEtmp2 As String
+        Dim sDBpv As String, sNomDBpv As String, sVendedor As String
         Dim iPos As Short
 
         strMsgPregunta = "¿Desea grabar al vendededor «" & cmbEncargados.Text & "»" + vbNewLine + _
                     " como encargado de «" & cmbEmpresas.Text & "»?"
 
         If SiOno(strMsgPregunta, "Confirme") Then
-            sEtmp = cmbEmpresas.Text
+            sDBpv = cmbEmpresas.Text
             ' "pv1 - Tienda": iPos = 4, so the database is "pv1" and Mid from 7 gives "Tienda".
             ' Database names must contain no spaces; "pv1" alone, with no trade name, gives "".
-            iPos = InStr(sEtmp, Space(1))
-            If iPos = 0 Then iPos = Len(sEtmp) + 1
-            sNomDBpv = Mid(sEtmp, iPos + 3)
-            sEtmp = vbLeft(sEtmp, iPos - 1)
+            iPos = InStr(sDBpv, Space(1))
+            If iPos = 0 Then iPos = Len(sDBpv) + 1
+            sNomDBpv = Mid(sDBpv, iPos + 3)
+            sDBpv = vbLeft(sDBpv, iPos - 1)
 
-            sEtmp2 = cmbEncargados.Text
-            iPos = InStr(sEtmp2, ChrW(160))
-            sEtmp2 = vbLeft(sEtmp2, iPos - 1)
+            sVendedor = cmbEncargados.Text
+            iPos = InStr(sVendedor, ChrW(160))
+            sVendedor = vbLeft(sVendedor, iPos - 1)
 
             deBdD.AddNewEdit()
-            deBdD.AgregaCampo("PuntoDeVenta", sEtmp, "'")
+            deBdD.AgregaCampo("PuntoDeVenta", sDBpv, "'")
             deBdD.AgregaCampo("NombreComercial", sNomDBpv, "'")
             ' Each Vendedor has at most one row. Saving again moves that salesperson to the new
             ' point of sale.
-            If AbrirConsulta(rEnc, "encargados WHERE Vendedor = '" & Replace(sEtmp2, "'", "''") & "'", "Id", False) Then
+            If AbrirConsulta(rEnc, "encargados WHERE Vendedor = '" & Replace(sVendedor, "'", "''") & "'", "Id", False) Then
                 deBdD.ActualizarRegistro(cApp.cnnBdD, "encargados", "Id = " & rEnc(0).ToString)
             Else
-                deBdD.AgregaCampo("Vendedor", sEtmp2, "'")
+                deBdD.AgregaCampo("Vendedor", sVendedor, "'")
                 deBdD.AgregarRegistro(cApp.cnnBdD, "encargados")
             End If
 
