@@ -190,27 +190,27 @@ Public Class MenuDashBoard
     ''' date is updated. The content is uploaded only in those two cases.
     ''' </summary>
     Private Sub VerQueSube()
-        Dim Cnx As String
+        Dim stRuta As String
         Dim Arch As String
-        Cnx = My.Application.Info.DirectoryPath
-        If vbRight(Cnx, 1) <> "\" Then
-            Cnx = Cnx & "\"
+        stRuta = My.Application.Info.DirectoryPath
+        If vbRight(stRuta, 1) <> "\" Then
+            stRuta = stRuta & "\"
         End If
-        Cnx = Cnx & "SubirArchivos\"
+        stRuta = stRuta & "SubirArchivos\"
         '
         If AbrirBdD(True) Then
-            Arch = Dir(Cnx & "*.*", vbNormal)
+            Arch = Dir(stRuta & "*.*", vbNormal)
             Do While Arch <> Space(0)
                 Dim NuevoORepla As Boolean
                 Dim vDR As Odbc.OdbcDataReader
                 Dim sArch As String
-                sArch = Cnx & Arch
+                sArch = stRuta & Arch
                 ' Doubling single quotes keeps a name such as O'Brien inside the SQL literal.
                 Dim ArchSQL As String = Replace(Arch, "'", "''")
                 ' Date template plus 24-hour time, in the same text form that is compared with
                 ' Actualizado.
-                Dim cVar As String = cApp.cPlantillaFecha & " HH:mm:ss"
-                Dim Fch As String = Format(FileDateTime(sArch), cVar)
+                Dim tmFormat As String = cApp.cPlantillaFecha & " HH:mm:ss"
+                Dim Fch As String = Format(FileDateTime(sArch), tmFormat)
                 vDR = Nothing
                 NuevoORepla = False
                 ' A failed lookup is taken as "no row", so the file is inserted.
@@ -231,7 +231,7 @@ Public Class MenuDashBoard
                 End If
                 ' The file is deleted whether or not it was uploaded, so a copy that is not newer
                 ' than the stored one is discarded.
-                Kill(Cnx & Arch)
+                Kill(stRuta & Arch)
                 Arch = Dir()
             Loop
         End If
@@ -271,18 +271,18 @@ Public Class MenuDashBoard
     ''' Toggles the window list: closes it if it is open, otherwise shows it beside the menu panel.
     ''' </summary>
     Private Sub btnVentanas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVentanas.Click
-        Dim ZZForma As System.Windows.Forms.Form
-        Dim ZZEstaAbierto As Boolean = False
-        For Each ZZForma In Application.OpenForms
-            If ZZForma.Name = "frmListaVentanas" Then
-                ZZEstaAbierto = True
-                ZZForma.Close()
+        Dim frmVentana As System.Windows.Forms.Form
+        Dim blEstaAbierto As Boolean = False
+        For Each frmVentana In Application.OpenForms
+            If frmVentana.Name = "frmListaVentanas" Then
+                blEstaAbierto = True
+                frmVentana.Close()
                 ' Closing removes the form from Application.OpenForms, so the enumeration must
                 ' stop here.
                 Exit For
             End If
         Next
-        If Not ZZEstaAbierto Then
+        If Not blEstaAbierto Then
             With frmListaVentanas
                 .StartPosition = FormStartPosition.Manual
                 .FormBorderStyle = Windows.Forms.FormBorderStyle.None
