@@ -42,12 +42,12 @@ Public NotInheritable Class AcercaDe
             prTexto &= Textito
         End If
     End Sub
-    Private Sub Agregale(Fechua As Date, Version As String)
+    Private Sub Agregale(Fecha As Date, Version As String)
         With rtbDescripcion
             ' Each entry starts on a new line as "date - version: " followed by the gathered
             ' sentences.
             .Text &=
-                  vbCrLf & Format(Fechua, cApp.cFormatoFechaLe) & " - " & Version & ": " & prTexto
+                  vbCrLf & Format(Fecha, cApp.cFormatoFechaLe) & " - " & Version & ": " & prTexto
             prTexto = Space(0)
         End With
     End Sub
