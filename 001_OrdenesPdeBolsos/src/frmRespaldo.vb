@@ -8,18 +8,18 @@ Public Class frmRespaldo
         GrabaCoordenadas(Me)
     End Sub
     Private Sub frmRespaldo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ComandOD As New Odbc.OdbcConnection
+        Dim CnnODBC As New Odbc.OdbcConnection
         ' Paths below are built by plain concatenation and need the trailing separator.
         If vbRight(stRuta, 1) <> "\" Then
             stRuta = stRuta & "\"
         End If
         If Not IO.File.Exists(stRuta & ExeRespaldador) Then
             Dim deBin As New pelmeDex.CamposBinPZ
-            If deBdD.AbrirBdD(ComandOD, deBdD, "generalseldazo", True) Then
-                deBin.ExtraeRPT(deBdD, "mysqldump.exe", ComandOD, "archivosvarios", "Archivo", "Renglon", "Contenido", stRuta, ExeRespaldador)
+            If deBdD.AbrirBdD(CnnODBC, deBdD, "generalseldazo", True) Then
+                deBin.ExtraeRPT(deBdD, "mysqldump.exe", CnnODBC, "archivosvarios", "Archivo", "Renglon", "Contenido", stRuta, ExeRespaldador)
             End If
             deBin = Nothing
-            deBdD.CerrarBdD(ComandOD)
+            deBdD.CerrarBdD(CnnODBC)
         End If
 
         ' The check box texts double as database names in RespaldaSegunCheck, so they must hold
