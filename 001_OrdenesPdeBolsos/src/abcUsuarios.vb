@@ -519,16 +519,12 @@ Public Class abcUsuarios
     End Sub
 
     Private Sub btnBodegas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBodegas.Click
-        Dim deOdcR As OdbcDataReader = Nothing
-
         If Me.clbBodegas.Items.Count > 0 Then
             Me.TabPage5.Parent = Me.TabControl1
             Me.TabControl1.SelectedTab = TabPage5
         Else
             jlMsgBox("Aún no están definidas las bodegas. Esto debe realizar en el módulo de «Configuración»", "Alerta", Nothing, MessageBoxIcon.Hand, 0, 1, 2, True)
         End If
-
-        deOdcR = Nothing
     End Sub
 
     Private Sub CargarBodegas()
@@ -546,7 +542,7 @@ Public Class abcUsuarios
                 End If
             End If
             Me.clbBodegas.Items.Add(stTexto)
-            i += CByte(1)
+            i += 1
         Loop
     End Sub
     Private Sub LlenaSuReja()

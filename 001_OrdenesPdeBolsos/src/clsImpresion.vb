@@ -60,7 +60,6 @@ Public Class clsImpresion
             ' traer pareados los campos y los valores
             ' Fecha, CDate("2006/01/01")
             ' Texto1, "HOLA"
-            mvFormulas = New Collection
             ' Items are paired to the report's Formulas by position: item 1 goes to index 0.
             mvFormulas = vNewValue
         End Set
@@ -68,9 +67,7 @@ Public Class clsImpresion
 
     Public ReadOnly Property MotivoError() As String
         Get
-            Dim vNewValue As String
-            vNewValue = mvMotivoError
-            MotivoError = vNewValue
+            Return mvMotivoError
         End Get
     End Property
 

@@ -173,7 +173,7 @@ Public Class frmRestauracion
     End Sub
     Private Sub ValidarRuta(ByVal stArchivo As String)
         Dim stStr, stCarExtra, stCadena As String
-        Dim shContador, shLongitud As Short
+        Dim shContador As Short
 
         ' Starting with a space lets paths containing spaces pass.
         stCadena = Space(1)

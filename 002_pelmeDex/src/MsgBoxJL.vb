@@ -44,8 +44,8 @@ Public Class MsgBoxJL
     Public Function Mostrar() As String
         Dim stBotones As List(Of String) = colBotones
         If stBotones.Count = 0 Then stBotones = New List(Of String)(New String() {"&Aceptar"})
-        Dim byCancelar As Byte = CByte(Math.Max(1, Math.Min(CInt(BotonCancel), stBotones.Count)))
-        Dim byDefault As Byte = CByte(Math.Max(1, Math.Min(CInt(BotonDefault), stBotones.Count)))
+        Dim byCancelar As Byte = CByte(Math.Max(1, Math.Min(BotonCancel, stBotones.Count)))
+        Dim byDefault As Byte = CByte(Math.Max(1, Math.Min(BotonDefault, stBotones.Count)))
         byNumeroBoton = byCancelar
 
         Dim frmCaja As New Form

@@ -87,9 +87,9 @@ Public Class frmRestauracion
             End If
             mvBdD.CerrarBdD(cnnBdD)
             PonerAviso("Resultado" & Str(byRetorno))
-            Dim tem As New Utilerias
-            tem.Sleep(2100)
-            tem = Nothing
+            Dim deUtilerias As New Utilerias
+            deUtilerias.Sleep(2100)
+            deUtilerias = Nothing
             Me.Close()
             Exit Sub
         End If
