@@ -369,7 +369,7 @@ Module Modulo
                 .RowTemplate.Height = AltoFilas
                 ' A query starting with "select" has no table name as its first word, so the first
                 ' table is bound by index. The comparison ignores case.
-                If stTabla.ToLower = "select".ToLower Then
+                If stTabla.ToLower = "select" Then
                     .DataSource = dtSet.Tables(0).DefaultView
                 Else
                     .DataSource = dtSet
@@ -404,7 +404,7 @@ Module Modulo
     ''' </summary>
     Public Function Acceso(ByVal inModulo As Int16, Optional ByVal Modulos As String = "") As Boolean
         If Modulos = Space(0) Then Modulos = pbUsers.Modulos
-        Acceso = Mid(Modulos, inModulo, 1).ToUpper = "S".ToUpper
+        Acceso = Mid(Modulos, inModulo, 1).ToUpper = "S"
     End Function
 
 #End Region

@@ -156,7 +156,7 @@ Public Class clsImpresion
                             ' Only data files starting with "datos" are repointed. The part from
                             ' the first dot on is kept, in lower case, after BaseDeDatosPZ. For
                             ' example, "datos.pedidos" with "pz2" becomes "pz2.pedidos".
-                            If vbLeft(stArchivosRPT, 5) = "datos".ToLower Then
+                            If vbLeft(stArchivosRPT, 5) = "datos" Then
                                 ubic = InStr(stArchivosRPT, ".")
                                 If ubic > 0 Then
                                     mvCrRp.DataFiles(bytI - 1) = mvBdDpz + Mid(stArchivosRPT, ubic)
@@ -165,7 +165,7 @@ Public Class clsImpresion
                         Next
                         ' "fmt" templates are previewed when VistaPreviaEF is on. The change stays
                         ' in inDestinoImpresion for later calls on this instance.
-                        If vbLeft(mvArchivoRPT, 3).ToLower = "fmt".ToLower _
+                        If vbLeft(mvArchivoRPT, 3).ToLower = "fmt" _
                         AndAlso cApp.VistaPreviaEF = True Then
                             inDestinoImpresion = 0
                         End If

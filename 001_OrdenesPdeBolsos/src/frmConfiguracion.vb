@@ -69,7 +69,7 @@ Public Class frmConfiguracion
         If AbrirBdD(True, False) Then
             deBdD.EjecutarConsulta(drBases, cApp.cnnBdD, "SHOW DATABASES")
             Do While drBases.Read
-                If vbLeft(CStr(drBases(0)), 5).ToLower = "datos".ToLower Then
+                If vbLeft(CStr(drBases(0)), 5).ToLower = "datos" Then
                     cBdd = CStr(drBases(0))
                     ' Must run before cBdd gets the trade-name suffix, since the stored value is
                     ' the bare database name.

@@ -16,7 +16,7 @@ Public Class frmListaVentanas
 
         For Each oFormulario In Application.OpenForms
 
-            If oFormulario.Name.ToLower = "frmlistaventanas".ToLower Or oFormulario.Name.ToLower = "menudashboard".ToLower Then
+            If oFormulario.Name.ToLower = "frmlistaventanas" Or oFormulario.Name.ToLower = "menudashboard" Then
                 Continue For
             End If
 
