@@ -3,7 +3,7 @@ Imports System.IO
 Imports OrdenesPdeBolsos
 
 ''' <summary>
-''' The rules the jobs rest on: the data layer, the ini, the message boxes, the keys of the fields,
+''' The rules beneath the program's screens: the data layer, the ini, the message boxes, the keys of the fields,
 ''' the windows' places, and the login with its access file.
 ''' </summary>
 Public Class Reglas
