@@ -22,7 +22,7 @@ Public Class xFormularios
     Public Sub IniciaFormulario()
         Dim frmDentro As Form = frmFormulario
         frmDentro.BackColor = ColorTranslator.FromWin32(inColorFondo)
-        Dim pnTitulo As Panel = yFormularios.BarraDeTitulo(frmDentro, TextoTitulo, FondoTitulo, 30)
+        Dim pnTitulo As Panel = yFormularios.BarraDeTitulo(frmDentro, TextoTitulo, FondoTitulo, yFormularios.AltoTitulo)
         yFormularios.AgregarBoton(pnTitulo, "X", TextoTitulo, Sub() frmDentro.Close())
         ' Controls that show the form through them take its colour.
         For Each ctlControl As Control In frmDentro.Controls

@@ -7,7 +7,7 @@ Public Class yFormularios
     Public FondoTitulo As Color = Color.SteelBlue
     Public Formulario As Form
 
-    Private Const AltoTitulo As Integer = 30
+    Friend Const AltoTitulo As Integer = 30
 
     Public Sub BordeFormulario(Optional ByVal blConCerrar As Boolean = True, Optional ByVal blConMinimizar As Boolean = True)
         Dim frmDialogo As Form = Formulario
