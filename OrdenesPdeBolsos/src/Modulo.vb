@@ -127,8 +127,7 @@ Module Modulo
         deBdD.cPassword = Space(0)
         deBdD.cUsuario = Space(0)
         deBdD.cRuta = Space(0)
-        ' Must match pblSuBaseDD in SuModulo.
-        deBdD.cMiBase = "bddtraspasos"
+        deBdD.cMiBase = pblSuBaseDD
         ' Visual styles apply only to windows created after this call, so it has to come before
         ' Conectar and its splash label.
         Application.EnableVisualStyles()

@@ -25,7 +25,7 @@ Public Class frmRespaldo
         ' The check box texts double as database names in RespaldaSegunCheck, so they must hold
         ' exact names.
         chkDePZ.Text = cApp.cBaseDDPZ
-        chkPrincipal.Text = "bddtraspasos"
+        chkPrincipal.Text = pblSuBaseDD
 
         lblRuta.Text = stRuta & "Respaldos"
         ' Stamped once at load, so every backup in this session shares the prefix; the file name
