@@ -263,7 +263,7 @@ Module Modulo
         Catch ex As Exception
             'Seguramente no existe cnnBdD
         End Try
-        If InStatus = 0 Then
+        If InStatus = ConnectionState.Closed Then
             If blEnPZ Then
                 Return deBdD.AbrirBdD(cApp.cnnPZ, deBdD, cApp.cBaseDDPZ, blAvisarSiError)
             Else
