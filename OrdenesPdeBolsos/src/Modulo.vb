@@ -333,15 +333,15 @@ Module Modulo
     ''' "clientes". A query without spaces is used whole.
     ''' </summary>
     Public Sub AbrirDataCombo(ByVal ElComboBox As Windows.Forms.ComboBox, ByVal ConsultaSQL As String, ByVal CampoAmostrar As String, Optional ByVal blEnPZ As Boolean = False)
-        Dim tbClientes As New DataSet
+        Dim dtSet As New DataSet
         Dim inPos As Int16
         Dim stTabla As String = ConsultaSQL
         inPos = InStr(ConsultaSQL, Space(1))
         If inPos > 0 Then
             stTabla = Trim(vbLeft(ConsultaSQL, inPos - 1))
         End If
-        AbrirDataSet(tbClientes, ConsultaSQL, CampoAmostrar, blEnPZ)
-        ElComboBox.DataSource = tbClientes.Tables(stTabla)
+        AbrirDataSet(dtSet, ConsultaSQL, CampoAmostrar, blEnPZ)
+        ElComboBox.DataSource = dtSet.Tables(stTabla)
         ElComboBox.DisplayMember = CampoAmostrar
     End Sub
 
